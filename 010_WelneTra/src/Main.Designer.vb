@@ -1,0 +1,65 @@
+Partial Public Class Main
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TextBox_CI_FirstName As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox_CI_State As System.Windows.Forms.TextBox
+    Friend WithEvents Label_CI_Zip As System.Windows.Forms.Label
+    Friend WithEvents TextBox_CI_Address2 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox_CI_City As System.Windows.Forms.TextBox
+    Friend WithEvents Label_CI_Salutation As System.Windows.Forms.Label
+    Friend WithEvents TextBox_CI_Address1 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox_CI_Email As System.Windows.Forms.TextBox
+    Friend WithEvents ComboBox_CI_Salutation As System.Windows.Forms.ComboBox
+    Friend WithEvents ToolBar As System.Windows.Forms.ToolBar
+    Friend WithEvents ToolBarButton_Separator0 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton_New As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton_Open As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton_Save As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton_Separator1 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton_Print As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton_PrintPreview As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton_Separator2 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton_Email As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton_DocumentLibrary As System.Windows.Forms.ToolBarButton
+    Friend WithEvents Button_Close As System.Windows.Forms.Button
+    Friend WithEvents MenuItem_File_OpenDefault As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem_File_SaveAsDefault As System.Windows.Forms.MenuItem
+    Friend WithEvents GroupBox_BQ As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox_CQ As System.Windows.Forms.GroupBox
+    Friend WithEvents ToolBarButton_MySavedQuotes As System.Windows.Forms.ToolBarButton
+    Friend WithEvents CheckBox_PD_Lock As System.Windows.Forms.CheckBox
+    Friend WithEvents ToolBarButton_OpenDefault As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton_SaveAsDefault As System.Windows.Forms.ToolBarButton
+    Friend WithEvents GroupBox_BQCQ_Dependents As System.Windows.Forms.GroupBox
+    Friend WithEvents MenuItem_Tools_Options As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem_Tools_Options_CheckForUpdates As System.Windows.Forms.MenuItem
+    Friend WithEvents TabPage_QMA_Applicant As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox_PO_Cover As System.Windows.Forms.GroupBox
+    Friend WithEvents RadioButton_Cover3 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton_Cover2 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton_Cover1 As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox_CI As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox_PO_Quote As System.Windows.Forms.GroupBox
+    Friend WithEvents RadioButton_Quote1 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton_Quote2 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton_Quote3 As System.Windows.Forms.RadioButton
+    Friend WithEvents Button_PO_RestoreDefault As System.Windows.Forms.Button
+    Friend WithEvents Button_PO_SaveAsDefault As System.Windows.Forms.Button
+    Friend WithEvents Button_Cover2 As System.Windows.Forms.Button
+    Friend WithEvents TextBox_Cover2 As System.Windows.Forms.TextBox
+    Friend WithEvents MenuItem_View_Proposal As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem_Tools_Options_PromptToSaveQuote As System.Windows.Forms.MenuItem
+    Friend WithEvents TextBox_PO_Instructions As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox_PO As System.Windows.Forms.GroupBox
+    Friend WithEvents ToolTip As System.Windows.Forms.ToolTip
+    Friend WithEvents ContextMenu_Matrix_SelectAll As System.Windows.Forms.MenuItem
+    Friend WithEvents ContextMenu_Matrix_SelectNone As System.Windows.Forms.MenuItem
+    Friend WithEvents ContextMenu_Matrix_Separator1 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem_Edit As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem_Edit_Quote As System.Windows.Forms.MenuItem
+    Friend WithEvents Button_Edit_Quote As System.Windows.Forms.Button
+    Friend WithEvents MenuItem_File_SaveAs As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem_File_Separator3 As System.Windows.Forms.MenuItem
+    Friend WithEvents Button_PO_SaveProposal As System.Windows.Forms.Button
+
+End Class
