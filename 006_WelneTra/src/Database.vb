@@ -14,6 +14,11 @@ Public Class Database
     Public Enum ConnectionType
         Quotes = 1
         Rates
+        ' Other names of the two files: the quote tables and the rates tables.
+        OleDb = Rates
+        adminParam = Rates
+        Access = Quotes
+        ModifyQuote = Quotes
     End Enum
 
 
