@@ -41,13 +41,13 @@ Partial Public Class Rates
         For Each planId In plans.Keys
             ' The caller's quote is changed, and afterwards it keeps the last plan, coinsurance
             ' and deductible visited.
-            quote("planId") = planId
+            quote.Item("planId") = planId
             premiums.Add(planId, New Hashtable)
             For Each coinsurance In plans(planId).Keys
-                quote("coinsurance") = coinsurance
+                quote.Item("coinsurance") = coinsurance
                 premiums(planId).Add(coinsurance, New Hashtable)
                 For Each deductible In plans(planId).Item(coinsurance).Keys
-                    quote("deductible") = deductible
+                    quote.Item("deductible") = deductible
                     ' Breakouts are excluded because only the total premium is stored under plan,
                     ' then coinsurance, then deductible.
                     premiums(planId).Item(coinsurance).Add(deductible, CalculateQuote(quote, Rates.BreakOuts.Exclude)("total").item("totalPremium"))
@@ -153,16 +153,16 @@ Partial Public Class Rates
     ''' <remarks>
     ''' State and deductible are only applicable to medical plans
     ''' </remarks>
-    Private Function GetBaseRates(ByVal planCategory As Parameters.PlanCategory, ByVal familyType As String, ByVal state As String, ByVal deductible As String, ByVal appAge As Integer, ByVal appSex As String, ByVal spsAge As Integer, ByVal spsSex As String, ByVal depAge As Integer, ByVal depSex As String) As Hashtable
+    Private Function GetBaseRates(ByVal planCategory As PlanCategory, ByVal familyType As String, ByVal state As String, ByVal deductible As String, ByVal appAge As Integer, ByVal appSex As String, ByVal spsAge As Integer, ByVal spsSex As String, ByVal depAge As Integer, ByVal depSex As String) As Hashtable
 
         Dim baseRates As Hashtable = New Hashtable
         Dim adoCmd As OleDbCommand
         Dim adoReader As OleDbDataReader
 
         ' Dental is always rated as family type "A", and vision rates "F" as "I".
-        If planCategory = Parameters.PlanCategory.Dental Then
+        If planCategory = PlanCategory.Dental Then
             familyType = "A"
-        ElseIf planCategory = Parameters.PlanCategory.Vision And familyType = "F" Then
+        ElseIf planCategory = PlanCategory.Vision And familyType = "F" Then
             familyType = "I"
         End If
 

@@ -3,6 +3,10 @@ Partial Public Class Rates
     Public Enum BreakOuts As Integer
         Exclude = 1
         Include = 2
+        ' The per-member breakouts that GetPremiums fills for Include, under the callers' names.
+        Benefits = Include
+        Detailed = Include
+        Primary = Include
     End Enum
 
     ''' <summary>

@@ -69,6 +69,39 @@ TextBox_CI_LastName.LostFocus, TextBox_CI_FirstName.LostFocus
 
     End Sub
 
+    ''' <summary>
+    ''' Start of the main window: the rate calculator (its "Ready" closes the splash), the Options
+    ''' and MRU menus and the default quote from the registry, then the registration, the
+    ''' effective date notice and the update check that the registry asks for.
+    ''' </summary>
+    Private Sub InitializeEnvironment()
+
+        Me.rateCalculator = New Rates(Me.IMO, Me.registry.SavedQuotesPath, AddressOf Me.splashScreen.SetStatus)
+        Me.calculatorVersion = Me.rateCalculator.GetVersion
+
+        Me.MenuItem_Tools_Options_PromptToSaveQuote.Checked = Me.registry.PromptToSaveQuote
+        Me.MenuItem_Tools_Options_ShowTheEffectiveDateNotice.Checked = Me.registry.ShowEffectiveDateNotice
+        Me.MenuItem_Tools_Options_CheckForUpdates.Checked = Me.registry.CheckForUpdates
+        Me.UpdateMRUList()
+
+        If Me.VerifyDefaultQuote(CInt(Me.registry.DefaultQuote)) Then Me.SetDefaultQuote(CInt(Me.registry.DefaultQuote)) Else Me.SetDefaultQuote(0)
+
+        If Me.registry.MustRegister Then Me.OpenRegistration(True)
+
+        If Me.registry.ShowEffectiveDateNotice Then
+            Dim notice As New EffectiveDateNotice
+            notice.ShowDialog(Me)
+            If notice.CheckBox_ToggleNotice.Checked Then
+                Me.registry.ShowEffectiveDateNotice = False
+                Me.MenuItem_Tools_Options_ShowTheEffectiveDateNotice.Checked = False
+            End If
+            notice.Dispose()
+        End If
+
+        If Me.registry.CheckForUpdates Then Me.OpenCheckForUpdates(True)
+
+    End Sub
+
     Private Sub MouseHover_Button_NetworkInfo(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_PD_NetworkInfo.MouseHover
 
         Me.Label_NetworkName.Text = Me.ComboBox_PD_PPO.Text

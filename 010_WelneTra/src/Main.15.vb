@@ -408,25 +408,25 @@ Partial Public Class Main
             ElseIf sender1 Is TextBox_CQ_DepRateUp Then
                 UpdateQuote("depRateUp", "0", False)
             ElseIf sender1 Is TextBox_BQ_DepRateUp1 Then
-                UpdateQuote("depRateUp.1", "0", False)
+                UpdateQuote("depRateUp1", "0", False)
             ElseIf sender1 Is TextBox_BQ_DepRateUp2 Then
-                UpdateQuote("depRateUp.2", "0", False)
+                UpdateQuote("depRateUp2", "0", False)
             ElseIf sender1 Is TextBox_BQ_DepRateUp3 Then
-                UpdateQuote("depRateUp.3", "0", False)
+                UpdateQuote("depRateUp3", "0", False)
             ElseIf sender1 Is TextBox_BQ_DepRateUp4 Then
-                UpdateQuote("depRateUp.4", "0", False)
+                UpdateQuote("depRateUp4", "0", False)
             ElseIf sender1 Is TextBox_BQ_DepRateUp5 Then
-                UpdateQuote("depRateUp.5", "0", False)
+                UpdateQuote("depRateUp5", "0", False)
             ElseIf sender1 Is TextBox_BQ_DepRateUp6 Then
-                UpdateQuote("depRateUp.6", "0", False)
+                UpdateQuote("depRateUp6", "0", False)
             ElseIf sender1 Is TextBox_BQ_DepRateUp7 Then
-                UpdateQuote("depRateUp.7", "0", False)
+                UpdateQuote("depRateUp7", "0", False)
             ElseIf sender1 Is TextBox_BQ_DepRateUp8 Then
-                UpdateQuote("depRateUp.8", "0", False)
+                UpdateQuote("depRateUp8", "0", False)
             ElseIf sender1 Is TextBox_BQ_DepRateUp9 Then
-                UpdateQuote("depRateUp.9", "0", False)
+                UpdateQuote("depRateUp9", "0", False)
             ElseIf sender1 Is TextBox_BQ_DepRateUp10 Then
-                UpdateQuote("depRateUp.10", "0", False)
+                UpdateQuote("depRateUp10", "0", False)
             End If
 
             ' This assignment is not guarded by initializing, so it runs this handler again with

@@ -4,6 +4,12 @@ Public Enum ApplicationMode
     ''' </summary>
     Standalone = 1&
     WebService
+    ' Rates' modes: Live, Database and Calculation are the one database-backed mode under three
+    ' names; Offline caches nothing.
+    Live
+    Database = Live
+    Calculation = Live
+    Offline
 End Enum
 Public Enum ShowOrHide
     Hide = 1&
@@ -14,12 +20,26 @@ Public Enum Attachment
     File
     Path
     Size
+    Filename
+    Title = Description
+    Quote = Path
 End Enum
 
 Public Enum PlanCategory
     HSA = 1&
     HSAPLUS
     PPO
+    HDHP
+    HSA_PPO
+    HSA_INTERSECT
+    NonHSA
+    PPO1
+    PPO2
+    MajorMedical
+    CriticalCare
+    IndemnityMajorMed
+    Dental
+    Vision
 End Enum
 
 Public Enum IMO
@@ -27,4 +47,9 @@ Public Enum IMO
     CIB
     HA
     FR
+    Leads
+    CCN50
+    CCNHMS
+    CCNHNS
+    CALIBER
 End Enum

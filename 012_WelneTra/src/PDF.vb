@@ -15,6 +15,7 @@ Partial Public Class PDF
         Me.calculatorVersion = calculatorVersion
         Me.currentVersion = currentVersion
         quoteParameters = New Parameters
+        parameters = quoteParameters
         pdfFields = New Hashtable(3)
         Me.templatesPath = templatesPath
     End Sub

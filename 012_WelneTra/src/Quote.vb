@@ -238,7 +238,7 @@ Partial Public Class Quote
         Or key = "DEPCNT" Or key.Contains("DEPRATEUP") Or key = "PROPOSALCOVER" Or key = "PROPOSALQUOTE" Then
         ' Convert.ToByte throws OverflowException outside 0 to 255 and FormatException for
         ' non-numeric text, e.g. "300" fails. Any key containing DEPRATEUP takes this branch.
-        Dim byteValue As Byte = Convert.ToByte(Value)
+        Dim byteValue As Byte = System.Convert.ToByte(Value)
         Select Case key
           Case "LIFETIMEMAXIMUM"
             If _lifetimeMaximum <> byteValue Then
@@ -348,7 +348,7 @@ Partial Public Class Quote
         End Select
       ElseIf key = "PLANID" Or key = "ZIP" Then
         ' Numeric text loses leading zeros here, e.g. a zip of "07001" is stored as 7001.
-        Dim integerValue As Integer = Convert.ToInt32(Value)
+        Dim integerValue As Integer = System.Convert.ToInt32(Value)
         Select Case key
           Case "PLANID"
             If _planId <> integerValue Then
@@ -1260,6 +1260,49 @@ Partial Public Class Quote
   End Sub
 
   ''' <summary>
+  ''' Puts every field back to a new quote's state: unsaved, clean, made by the current calculator,
+  ''' empty texts, zero numbers, dates of 1900/01/01 (unset), no proposal forms and no attachment.
+  ''' </summary>
+  Private Sub InitializeQuote()
+    Dim unset As Date = Date.Parse("1900/01/01")
+
+    _Id = 0
+    _isDirty = False
+    _calculatorVersion = _currentCalculatorVersion
+    _revisedDate = unset
+    _proposalForms = New Hashtable
+
+    _association = "" : _coinsurance = "" : _deductible = "" : _drCopay = ""
+    _effectiveDate = unset : _lifetimeMaximum = 0 : _planId = 0 : _ppoNetwork = ""
+    _rateGuarantee = 0 : _rxBenefit = "" : _state = "" : _zip = 0
+
+    _appAge = 0 : _appDob = unset : _appRateUp = 0 : _appSex = "" : _appTob = "" : _appType = ""
+    _spsAge = 0 : _spsDob = unset : _spsRateUp = 0 : _spsSex = "" : _spsTob = "" : _spsType = ""
+
+    _childQuote = 0 : _depCnt = 0 : _depRateUp = 0
+    _depRateUp1 = 0 : _depRateUp2 = 0 : _depRateUp3 = 0 : _depRateUp4 = 0 : _depRateUp5 = 0
+    _depRateUp6 = 0 : _depRateUp7 = 0 : _depRateUp8 = 0 : _depRateUp9 = 0 : _depRateUp10 = 0
+    _depSex = "" : _depTob = ""
+
+    _proposalCover = 0 : _proposalQuote = 0 : _proposalMemoFile = "" : _proposalMemoText = ""
+
+    _lifeInsurance = "" : _maternity = "" : _supplementalAccident = "" : _state_CO_HHC = ""
+    _state_GA_BMM = "" : _state_GA_BMT = "" : _state_GA_HHT = "" : _state_GA_MDB = "" : _state_GA_MOB = ""
+    _state_MS_DSM = "" : _state_MS_MAM = "" : _state_MS_MIL = "" : _state_MS_DAN = "" : _state_MS_CIM = ""
+    _state_TX_SMB = ""
+
+    _ci_salutation = "" : _ci_firstName = "" : _ci_middleInitial = "" : _ci_lastName = ""
+    _ci_address1 = "" : _ci_address2 = "" : _ci_city = ""
+    _ci_phone_a = "" : _ci_phone_b = "" : _ci_phone_c = "" : _ci_email = ""
+
+    attachmentInfo = New Hashtable
+    attachmentInfo("desc") = ""
+    attachmentInfo("file") = New Byte() {}
+    attachmentInfo("path") = ""
+    attachmentInfo("size") = 0
+  End Sub
+
+  ''' <summary>
   ''' Loads the stored quote without contact fields and with id 0, so saving it creates a new row.
   ''' </summary>
   Public Sub Copy(ByVal quoteId As Int32)
@@ -1651,7 +1694,7 @@ Partial Public Class Quote
       cmd.CommandText = "INSERT INTO quote_proposal_forms (quoteId, documentId) VALUES (?, ?)"
       ' Keys must be numeric text. A non-numeric key throws FormatException after the old rows
       ' have already been deleted.
-      cmd.Parameters("@documentId").Value = Convert.ToInt32(entry)
+      cmd.Parameters("@documentId").Value = System.Convert.ToInt32(entry)
       If cmd.ExecuteNonQuery() = 0 Then
         Throw New Exception("Unknown error occurred while trying to save quote proposal form (" & entry & ")")
       End If
