@@ -11,7 +11,7 @@ Imports Microsoft.Win32
 ''' </summary>
 Public Class MainWindow
 
-    Public Shared ReadOnly InstallPath As String = AppDomain.CurrentDomain.BaseDirectory
+    Public Shared ReadOnly InstallPath As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "/"
 
     ''' <summary>
     ''' Writes the base values with a complete registration, no notice, no update check and no
@@ -41,25 +41,41 @@ Public Class MainWindow
         Microsoft.Win32.Registry.LocalMachine.CreateSubKey(WelneTra.Registry.ApplicationKey & subKey).SetValue(name, value)
     End Sub
 
+    Private Shared ReadOnly work As New Concurrent.BlockingCollection(Of Action)
+    Private Shared uiThread As Thread
+
     ''' <summary>
-    ''' Runs a test's body on a UI thread of its own and rethrows what failed there.
+    ''' Runs a test's body on the one UI thread that all window tests share, and rethrows what
+    ''' failed there; the windows it left open are disposed.
     ''' </summary>
     Public Shared Sub Run(body As Action)
+        SyncLock work
+            If uiThread Is Nothing Then
+                uiThread = New Thread(Sub()
+                                          For Each item As Action In work.GetConsumingEnumerable()
+                                              item()
+                                          Next
+                                      End Sub)
+                uiThread.SetApartmentState(ApartmentState.STA)
+                uiThread.IsBackground = True
+                uiThread.Start()
+            End If
+        End SyncLock
         Dim failure As ExceptionDispatchInfo = Nothing
-        Dim ui As New Thread(Sub()
-                                 Try
-                                     body()
-                                 Catch ex As Exception
-                                     failure = ExceptionDispatchInfo.Capture(ex)
-                                 Finally
-                                     For Each form As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                                         form.Dispose()
-                                     Next
-                                 End Try
-                             End Sub)
-        ui.SetApartmentState(ApartmentState.STA)
-        ui.Start()
-        If Not ui.Join(TimeSpan.FromMinutes(3)) Then Throw New TimeoutException("The UI thread did not end")
+        Dim done As New ManualResetEventSlim()
+        work.Add(Sub()
+                     Try
+                         body()
+                     Catch ex As Exception
+                         failure = ExceptionDispatchInfo.Capture(ex)
+                     Finally
+                         For Each form As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                             form.Dispose()
+                         Next
+                         done.Set()
+                     End Try
+                 End Sub)
+        If Not done.Wait(TimeSpan.FromMinutes(3)) Then Throw New TimeoutException("The UI thread did not end")
         If failure IsNot Nothing Then failure.Throw()
     End Sub
 
