@@ -8,7 +8,7 @@ Public Class Updater
     Dim cfgFile As String = "WelneTra.Updater.xml"
     Dim cfgPath As String = ""
     Dim quotesDatabase As WelneTra.Update.Database
-    Dim appRegistry As WelneTra.Updater.Registry
+    Dim appRegistry As WelneTra.Updating.Registry
     Dim SIM As Mutex
 #Region "ngen"
     <System.Runtime.InteropServices.DllImport("mscoree.dll", EntryPoint:="GetCORSystemDirectory", ExactSpelling:=True, CharSet:=System.Runtime.InteropServices.CharSet.Ansi, SetLastError:=True)> _
@@ -46,7 +46,7 @@ Public Class Updater
             End If
         End While
 
-        appRegistry = New WelneTra.Updater.Registry
+        appRegistry = New WelneTra.Updating.Registry
 
         ' Add any initialization after the InitializeComponent() call.
 
@@ -97,7 +97,7 @@ Public Class Updater
             Case "COPY"
                 ' The source is relative to the working directory, in a folder named after the
                 ' update version, for example 1.2.3\a.dll.
-                Dim sourcePath As String = updateVersion & "\" & updateData
+                Dim sourcePath As String = CurDir() & "\" & updateVersion & "\" & updateData
                 Dim installPath As String
                 If Not IO.File.Exists(sourcePath) Then
                     MessageBox.Show("Unable to process update; failed to find file: " & sourcePath & ". Update has been cancelled.", "WelneTra Updater", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -133,7 +133,7 @@ Public Class Updater
                 Dim arguments As String = updateNode.Attributes.GetNamedItem("Arguments").Value
                 ExecuteNgen(arguments)
             Case "SQL"
-                Dim sourcePath As String = updateVersion & "\" & updateData
+                Dim sourcePath As String = CurDir() & "\" & updateVersion & "\" & updateData
                 If Not IO.File.Exists(sourcePath) Then
                     MessageBox.Show("Unable to process update; failed to find file: " & sourcePath & ". Update has been cancelled.", "WelneTra Updater", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End

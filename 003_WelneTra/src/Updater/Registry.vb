@@ -1,4 +1,4 @@
-Namespace Updater
+Namespace Updating
 
     ''' <summary>
     ''' Loads the three base values once, at construction, and ends the process if any of them
