@@ -42,6 +42,7 @@ Public Class MainWindow
     End Sub
 
     Private Shared ReadOnly work As New Concurrent.BlockingCollection(Of Action)
+    Private Shared ReadOnly answering As New List(Of Windows.Forms.Timer)
     Private Shared uiThread As Thread
 
     ''' <summary>
@@ -69,6 +70,9 @@ Public Class MainWindow
                      Catch ex As Exception
                          failure = ExceptionDispatchInfo.Capture(ex)
                      Finally
+                         ' A test's dialog handlers end with it, so none answers the next test's dialogs.
+                         answering.ForEach(Sub(timer) timer.Stop())
+                         answering.Clear()
                          For Each form As Form In Application.OpenForms.Cast(Of Form).ToArray()
                              form.Dispose()
                          Next
@@ -94,6 +98,7 @@ Public Class MainWindow
                                    Next
                                End Sub
         timer.Start()
+        answering.Add(timer)
         Return New Timers(timer, seen)
     End Function
 

@@ -238,8 +238,9 @@ Partial Public Class Main
         initializing = True
 
         ' The override list holds the IMO enum names, and the current IMO is selected by its name,
-        ' so both must come from the same enum.
-        ComboBox_IMO_Override.DataSource = [Enum].GetNames(GetType(IMO))
+        ' so both must come from the same enum. Only the IMOs the parameters hold lists for are
+        ' offered: the enum also names IMOs this program has no plans or associations for.
+        ComboBox_IMO_Override.DataSource = Array.FindAll([Enum].GetNames(GetType(IMO)), Function(name) parameters.drCopay.ContainsKey(name))
         ComboBox_IMO_Override.SelectedItem = Me.IMO.ToString
         ComboBox_IMO_Override.Visible = True
         Label_IMO_Override.Visible = True

@@ -562,7 +562,7 @@ Partial Public Class Main
             ComboBox_PD_Plan.ValueMember = "ValueMember"
             UpdateMatrixPlans(plans)
 
-            If planId = "" Then
+            If planId = "" Or planId = "0" Then
                 planId = GetDefaultPlanId(ratesDatabase, IMO, TextBox_State.Text, CStr(ComboBox_BQ_SpsSex.SelectedValue), planDepCnt).ToString()
             End If
 
