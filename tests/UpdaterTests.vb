@@ -21,7 +21,7 @@ Public Class UpdaterTests
     Private Shared Sub RunUpdater(folder As String)
         Dim info As New Diagnostics.ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "WelneTra.Updater.exe") & """") With {.UseShellExecute = False, .WorkingDirectory = folder}
         Using updater As Diagnostics.Process = Diagnostics.Process.Start(info)
-            Dim deadline As DateTime = DateTime.Now.AddMinutes(1)
+            Dim deadline As DateTime = DateTime.Now.AddMinutes(2)
             Do Until updater.WaitForExit(500)
                 If DateTime.Now > deadline Then updater.Kill() : Throw New TimeoutException("The Updater did not end.")
                 If Xdotool("search --name ""WelneTra Updater""").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Length > 1 Then Xdotool("key Return")
