@@ -183,8 +183,8 @@ TextBox_CI_LastName.LostFocus, TextBox_CI_FirstName.LostFocus
         ' A manual check always shows the dialog. An automatic check shows it only when an update
         ' is available.
         If Not automaticCheck Or (automaticCheck And update.updateAvailable = UpdateDialog.updateStatus.Yes) Then
-            Me.MenuItem_Tools_Options_CheckForUpdates.Checked = Me.registry.CheckForUpdates
             update.ShowDialog() 'PROCESS UPDATE
+            Me.MenuItem_Tools_Options_CheckForUpdates.Checked = Me.registry.CheckForUpdates
         End If
 
         ' installUpdate is read even when the dialog was not shown.

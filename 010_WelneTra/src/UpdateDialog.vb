@@ -93,7 +93,7 @@ Public Class UpdateDialog : Inherits System.Windows.Forms.Form
     End Sub
 
     Private Sub DownloadProgress(ByVal bytesRead As Int32, ByVal totalBytes As Int32)
-        If totalBytes <> 0 Then
+        If totalBytes > 0 Then
             Me.ProgressBar.Value = CInt(bytesRead / totalBytes * 100)
             Label_Status.Text = String.Format("{0:#,##0 MB} of {1:#,##0 MB} transferred ({2:0.0}%)", bytesRead * 0.000001, totalBytes * 0.000001, bytesRead / totalBytes * 100)
         End If
