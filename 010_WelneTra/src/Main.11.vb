@@ -403,8 +403,9 @@ Partial Public Class Main
             registry.ProposalOptions("proposalMemoFile") = ""
         ElseIf Me.RadioButton_Cover2.Checked Then
             registry.ProposalOptions("proposalCover") = Me.RadioButton_Cover2.Tag
-            ' A memo file path is kept only for the custom letter; the other choices clear it.
-            registry.ProposalOptions("proposalMemoFile") = Me.TextBox_Cover2.Text
+            ' A memo file path is kept only for the custom letter; the other choices clear it. The
+            ' text box shows only the file's name, the quote holds its path.
+            registry.ProposalOptions("proposalMemoFile") = Me.quote.proposalMemoFile
         ElseIf Me.RadioButton_Cover3.Checked Then
             registry.ProposalOptions("proposalCover") = Me.RadioButton_Cover3.Tag
             registry.ProposalOptions("proposalMemoFile") = ""

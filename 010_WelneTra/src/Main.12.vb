@@ -491,6 +491,11 @@ Partial Public Class Main
                     ' view of the proposal options.
                     TabControl_QMA.SelectedIndex = 2
                     OpenCustomCoverLetter()
+                Else
+                    ' The letter's text goes into the quote with its file, as the letter picker does.
+                    Dim letter As New RichTextBox
+                    letter.LoadFile(registry.ProposalOptions("proposalMemoFile"))
+                    UpdateQuote("proposalMemoText", letter.Text, True)
                 End If
 
             Case "2"

@@ -725,7 +725,7 @@ Public Class MySavedQuotes
 
     End Sub
 
-    Private Sub MouseDown_Table_Quote(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub MouseDown_Table_Quote(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Table_Quote.MouseDown
 
 #Region " Local Variables "
         Dim quoteId As Integer
@@ -738,7 +738,9 @@ Public Class MySavedQuotes
 #End Region
 
 #Region " Start Drag-n-Drop for LeftButton Click "
-        If e.Button = MouseButtons.Left Then
+        ' Only a first press starts a drag: the drag would take the second press of a double click,
+        ' which opens the quote.
+        If e.Button = MouseButtons.Left And e.Clicks = 1 Then
 
             ' Retrieve QuoteId
             quoteId = Me.TableModel_Quote.Selections.SelectedItems(0).Tag.Item("properties").Item("quoteId")
@@ -772,7 +774,7 @@ Public Class MySavedQuotes
                 Me.Cursor = Cursors.AppStarting
 
                 ' Delete Saved Quote
-                Me.myParentQuote.Delete(quoteId)
+                Me.myParent.quote.Delete(quoteId)
 
                 ' Refresh Saved Quotes list
                 Me.QuoteRefresh(quoteId)
