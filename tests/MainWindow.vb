@@ -112,6 +112,18 @@ Public Class MainWindow
         Return main
     End Function
 
+    ''' <summary>
+    ''' The text of a PDF as pdftotext lays it out.
+    ''' </summary>
+    Public Shared Function PdfText(file As String) As String
+        Dim info As New Diagnostics.ProcessStartInfo("pdftotext", "-layout """ & file & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Using pdftotext As Diagnostics.Process = Diagnostics.Process.Start(info)
+            Dim text As String = pdftotext.StandardOutput.ReadToEnd()
+            pdftotext.WaitForExit()
+            Return text
+        End Using
+    End Function
+
     Public Shared Sub Pump(Optional rounds As Integer = 10)
         For i As Integer = 1 To rounds
             Application.DoEvents()

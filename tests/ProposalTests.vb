@@ -102,15 +102,6 @@ Public Class ProposalTests
         Return file
     End Function
 
-    Private Shared Function PdfText(file As String) As String
-        Dim info As New Diagnostics.ProcessStartInfo("pdftotext", "-layout """ & file & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}
-        Using pdftotext As Diagnostics.Process = Diagnostics.Process.Start(info)
-            Dim text As String = pdftotext.StandardOutput.ReadToEnd()
-            pdftotext.WaitForExit()
-            Return text
-        End Using
-    End Function
-
     ''' <summary>
     ''' Runs xdotool while the UI thread keeps handling the mouse events it makes.
     ''' </summary>
@@ -179,7 +170,7 @@ Public Class ProposalTests
 
                 Assert.Single(Application.OpenForms.OfType(Of WelneTra.PreviewDialog)())
                 Assert.Equal(Path.GetTempPath(), Path.GetDirectoryName(main.quote.GetCachedFilename) & "/")
-                Dim text As String = PdfText(main.quote.GetCachedFilename)
+                Dim text As String = MainWindow.PdfText(main.quote.GetCachedFilename)
                 Assert.Contains("Dear Jane Doe,", text)
                 Assert.Contains(LetterText, text)
                 Assert.Contains(plan, text)
@@ -215,7 +206,7 @@ Public Class ProposalTests
                 main.TabControl_QMA.SelectedIndex = 2
                 Click(main.Button_PO_PreviewProposal)
                 Assert.Equal({"Do you want to save the current quote?"}, dialogs.Messages)
-                Dim text As String = PdfText(main.quote.GetCachedFilename)
+                Dim text As String = MainWindow.PdfText(main.quote.GetCachedFilename)
                 Assert.Contains(LetterText, text)
                 Assert.Contains("PPO Copay", text)
                 Assert.DoesNotContain("1st Month's Total Remittance", text)
@@ -235,7 +226,7 @@ Public Class ProposalTests
                 dialogs.Files.Enqueue(pdf)
                 Click(main.MenuItem_File_Save)
                 Assert.Equal("WelneTra - Zensanix Life and Health - Doe, Jane (1)", main.Text)
-                Dim text As String = PdfText(pdf)
+                Dim text As String = MainWindow.PdfText(pdf)
                 Assert.Contains("Jane Doe", text)
                 Assert.Contains(Premium(main, "1st Month's Total Remittance"), text)
                 Click(main.MenuItem_File_Close)

@@ -239,11 +239,9 @@ Public Class ToolsTests
                            MainWindow.Pump()
                            main.MenuItem_File_PrintPreview.PerformClick()
                            Assert.Single(Application.OpenForms.OfType(Of WelneTra.PreviewDialog))
-                           Using pdftotext As Diagnostics.Process = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("pdftotext", """" & main.quote.GetCachedFilename & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-                               Dim proposal As String = pdftotext.StandardOutput.ReadToEnd()
-                               Assert.Contains("Jane Agent", proposal)
-                               Assert.Contains("Dallas, TX 75001", proposal)
-                           End Using
+                           Dim proposal As String = MainWindow.PdfText(main.quote.GetCachedFilename)
+                           Assert.Contains("Jane Agent", proposal)
+                           Assert.Contains("Dallas, TX 75001", proposal)
                        End Sub)
     End Sub
 
