@@ -96,7 +96,9 @@ Public Class QuotingTests
                            Assert.Equal("197.20", Total(main))
                            Assert.Equal("$222.20", Row(main, "1st Month's Total Remittance")(4))
                            ' Every plan in the matrix: PPO Copay 80% / $1,000 is 220 x 1.1 + copay 10 x 1.1 + pharmacy 20 + 10 association.
-                           Assert.Equal(6, main.TableModel_Matrix.Rows.Count)
+                           ' HSA Saver, which the rates price for one life at 0, is not offered to a single applicant.
+                           Assert.Equal({"1", "3"}, CType(main.ComboBox_PD_Plan.DataSource, ArrayList).Cast(Of WelneTra.Parameter).Select(Function(p) p.ValueMember))
+                           Assert.Equal(4, main.TableModel_Matrix.Rows.Count)
                            Assert.Equal("283.00", Premium(main, "1-80-D1").Text)
                            Assert.Equal("230.00", Premium(main, "3-80-D2").Text)
                            Assert.Equal("197.20", Premium(main, "3-70-D3").Text)
@@ -192,18 +194,18 @@ Public Class QuotingTests
                            main.TextBox_Zip.Text = "75001"
                            main.TextBox_BQ_AppAge.Text = "40"
                            main.MenuItem_View_Matrix.PerformClick()
-                           Assert.Equal("xxxxxx", Selection(main))
+                           Assert.Equal("xxxx", Selection(main))
                            Assert.Equal(Drawing.Color.Gold, Premium(main, "3-70-D3").BackColor)
 
                            main.ContextMenu_Matrix_SelectNone.PerformClick()
                            main.TableModel_Matrix.Rows(2).Cells(0).Checked = True
                            ' A change rebuilds the matrix from the selection kept for the proposal.
                            main.ComboBox_BQ_AppTob.SelectedValue = "Y"
-                           Assert.Equal("ooxooo", Selection(main))
+                           Assert.Equal("ooxo", Selection(main))
                            Assert.Equal("234.64", Premium(main, "3-70-D3").Text)
                            main.ContextMenu_Matrix_SelectAll.PerformClick()
                            main.ContextMenu_Matrix_Refresh.PerformClick()
-                           Assert.Equal("xxxxxx", Selection(main))
+                           Assert.Equal("xxxx", Selection(main))
                            Assert.Equal("Ready", main.StatusBarPanel_Help.Text)
 
                            ' PPO Copay 70% / $5,000 with tobacco: 216 x 1.04 + copay 12 x 1.155 + pharmacy 24 x 1.05 + 10.
@@ -254,6 +256,7 @@ Public Class QuotingTests
                            Assert.False(main.Button_PD_Plan.Enabled)
                            main.TextBox_Zip.Text = "80202"
                            main.TextBox_BQ_AppAge.Text = "40"
+                           main.TextBox_BQ_SpsAge.Text = "38"
                            main.ComboBox_PD_Plan.SelectedValue = "7"
                            Assert.True(main.Button_PD_Plan.Enabled)
                            main.Button_PD_Plan.PerformClick()

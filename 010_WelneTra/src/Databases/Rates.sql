@@ -1,7 +1,7 @@
 -- WelneTra.Rates.mdb: plans, codes, documents and rates. Built into a SQLite file by
 -- Databases.targets. Dates are text yyyy-MM-dd HH:mm:ss; text compares without regard to case.
 -- Offered: states CO (zips 80000-81699) and TX (75000-79999), IMOs AHU, CIB, HA and FR, plans 1 and
--- 3 (PPO) and 7 (HSA). 'XX' in a state column stands for every state. Rate tables hold the
+-- 3 (PPO) and 7 (HSA, to families only). 'XX' in a state column stands for every state. Rate tables hold the
 -- deductible value as text ('2500') and the coinsurance code ('80').
 
 -- Lists the rate tables below are generated from; they go with the session.
@@ -35,11 +35,12 @@ CREATE TABLE rates_plans (
   basicQuote TINYINT NOT NULL,
   childQuote TINYINT NOT NULL
 );
--- Plan 1 has doctor copays and a pharmacy benefit; plans 3 and 7 have neither.
+-- Plan 1 has doctor copays and a pharmacy benefit; plans 3 and 7 have neither. Plan 7 is not
+-- offered to a single applicant: its plan type prices one life only in types 5 and 7 (Rates.5.vb).
 INSERT INTO rates_plans VALUES
   (1, 2, 'PPO Copay', 1, 1, 1, 1, 1, 1),
   (3, 2, 'PPO Saver', 2, 1, 1, 1, 1, 0),
-  (7, 1, 'HSA Saver', 3, 1, 1, 1, 1, 0);
+  (7, 1, 'HSA Saver', 3, 1, 0, 1, 1, 0);
 
 CREATE TABLE rates_plan_coinsurance_codes (
   code TEXT COLLATE NOCASE PRIMARY KEY,
