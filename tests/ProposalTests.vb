@@ -181,6 +181,12 @@ Public Class ProposalTests
                 Assert.DoesNotContain("$1,000 / 70%", text)
                 Assert.DoesNotContain("HSA Saver", text)
                 Assert.Empty(dialogs.Messages)
+
+                ' The preview left open is disposed with the main window at the exit.
+                Dim preview As WelneTra.PreviewDialog = Application.OpenForms.OfType(Of WelneTra.PreviewDialog).Single()
+                dialogs.Buttons.Enqueue("No")
+                Click(main.MenuItem_File_Exit)
+                Assert.True(preview.IsDisposed)
             End Sub)
     End Sub
 
@@ -394,6 +400,13 @@ Public Class ProposalTests
                 Assert.False(main.MenuItem_File_OpenDefault.Enabled)
                 Assert.Equal(3, dialogs.Messages.Count)
                 Assert.Contains("Unable to delete currently open quote.", dialogs.Messages(1))
+
+                ' The preview left open is disposed with the window that owns it.
+                ClickRow(main, list, 0)
+                Click(list.MenuItem_File_PrintPreview)
+                preview = Application.OpenForms.OfType(Of WelneTra.PreviewDialog).Single()
+                Click(list.MenuItem_File_Exit)
+                Assert.True(preview.IsDisposed)
             End Sub)
     End Sub
 

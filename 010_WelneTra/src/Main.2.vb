@@ -172,6 +172,9 @@ Partial Public Class Main
             If Not (components Is Nothing) Then
                 components.Dispose()
             End If
+            If Not (previewDialog Is Nothing) Then
+                previewDialog.Dispose()
+            End If
         End If
         MyBase.Dispose(disposing)
     End Sub

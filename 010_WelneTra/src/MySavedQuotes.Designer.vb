@@ -7,6 +7,9 @@ Partial Class MySavedQuotes
             If Not (components Is Nothing) Then
                 components.Dispose()
             End If
+            If Not (previewDialog Is Nothing) Then
+                previewDialog.Dispose()
+            End If
         End If
         MyBase.Dispose(disposing)
         database2.Dispose()
