@@ -1,3 +1,4 @@
+Imports System.Reflection
 Imports System.Runtime.ExceptionServices
 Imports System.Threading
 Imports System.Windows.Forms
@@ -35,10 +36,15 @@ Public Class MainWindow
             New String() {"email", "agent@example.com"}}
             registration.SetValue(pair(0), pair(1))
         Next
+        ' Closed keys are written to disk, where a started program reads them.
+        key.Close()
+        registration.Close()
     End Sub
 
     Public Shared Sub SetValue(name As String, value As String, Optional subKey As String = "")
-        Microsoft.Win32.Registry.LocalMachine.CreateSubKey(WelneTra.Registry.ApplicationKey & subKey).SetValue(name, value)
+        Using key As RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(WelneTra.Registry.ApplicationKey & subKey)
+            key.SetValue(name, value)
+        End Using
     End Sub
 
     Private Shared ReadOnly work As New Concurrent.BlockingCollection(Of Action)
@@ -113,15 +119,49 @@ Public Class MainWindow
     End Function
 
     ''' <summary>
+    ''' Runs a program until it ends and returns what it wrote to its standard output.
+    ''' </summary>
+    Public Shared Function Output(program As String, arguments As String) As String
+        Dim info As New Diagnostics.ProcessStartInfo(program, arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Using started As Diagnostics.Process = Diagnostics.Process.Start(info)
+            Dim text As String = started.StandardOutput.ReadToEnd()
+            started.WaitForExit()
+            Return text
+        End Using
+    End Function
+
+    ''' <summary>
     ''' The text of a PDF as pdftotext lays it out.
     ''' </summary>
     Public Shared Function PdfText(file As String) As String
-        Dim info As New Diagnostics.ProcessStartInfo("pdftotext", "-layout """ & file & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}
-        Using pdftotext As Diagnostics.Process = Diagnostics.Process.Start(info)
-            Dim text As String = pdftotext.StandardOutput.ReadToEnd()
-            pdftotext.WaitForExit()
-            Return text
-        End Using
+        Return Output("pdftotext", "-layout """ & file & """ -")
+    End Function
+
+    ''' <summary>The text that a message box shows.</summary>
+    Public Shared Function MessageText(box As Form) As String
+        Return CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box))
+    End Function
+
+    ''' <summary>Answers the message boxes that open, the first with replies(0) and so on, keeping their texts.</summary>
+    Public Shared Sub AnswerMessages(texts As List(Of String), ParamArray replies() As DialogResult)
+        Dim answering As Timers = Nothing
+        answering = WhenShown(Of Form)(
+            Sub(box)
+                If box.GetType().Name <> "MessageBoxForm" Then Return
+                texts.Add(MessageText(box))
+                box.DialogResult = replies(texts.Count - 1)
+                ' Reading Count stops the handler once every reply is given.
+                If texts.Count = replies.Length Then Dim answered As Integer = answering.Count
+            End Sub)
+    End Sub
+
+    ''' <summary>A port of 127.0.0.1 that nothing listens on.</summary>
+    Public Shared Function FreePort() As Integer
+        Dim listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        listener.Start()
+        Dim port As Integer = CType(listener.LocalEndpoint, Net.IPEndPoint).Port
+        listener.Stop()
+        Return port
     End Function
 
     Public Shared Sub Pump(Optional rounds As Integer = 10)

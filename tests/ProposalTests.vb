@@ -1,5 +1,4 @@
 Imports System.Drawing
-Imports System.Reflection
 Imports System.Windows.Forms
 Imports XPTable.Models
 
@@ -28,7 +27,7 @@ Public Class ProposalTests
 
         Public Sub Answer(dialog As Form)
             If dialog.GetType().Name = "MessageBoxForm" Then
-                Messages.Add(CStr(dialog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog)))
+                Messages.Add(MainWindow.MessageText(dialog))
                 If Buttons.Count = 0 Then dialog.Close() Else Press(dialog, Buttons.Dequeue())
             ElseIf dialog.GetType().Name = "DialogForm" Then
                 If Files.Count = 0 Then Press(dialog, "Cancel") : Return

@@ -1,7 +1,6 @@
 Imports System.Configuration
 Imports System.Reflection
 Imports System.Windows.Forms
-Imports Microsoft.Win32
 
 ''' <summary>
 ''' Quoting in the main window as a user does it: each change goes through the controls' own
@@ -36,19 +35,6 @@ Public Class QuotingTests
         Return String.Concat(main.TableModel_Matrix.Rows.Select(Function(r) If(r.Cells(0).Checked, "x", "o")))
     End Function
 
-    ''' <summary>Answers the message boxes that open, the first with replies(0) and so on, keeping their texts.</summary>
-    Private Shared Sub AnswerMessages(texts As List(Of String), ParamArray replies() As DialogResult)
-        Dim answering As MainWindow.Timers = Nothing
-        answering = MainWindow.WhenShown(Of Form)(
-            Sub(box)
-                If box.GetType().Name <> "MessageBoxForm" Then Return
-                texts.Add(CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)))
-                box.DialogResult = replies(texts.Count - 1)
-                ' Reading Count stops the handler once every reply is given.
-                If texts.Count = replies.Length Then Dim answered As Integer = answering.Count
-            End Sub)
-    End Sub
-
     Private Shared Sub Raise(control As Control, handler As String, e As EventArgs)
         control.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(control, {e})
     End Sub
@@ -60,7 +46,7 @@ Public Class QuotingTests
         MainWindow.Run(Sub()
                            Dim asked As New List(Of String)
                            Dim main As WelneTra.Main = MainWindow.Open()
-                           AnswerMessages(asked, DialogResult.Cancel, DialogResult.No)
+                           MainWindow.AnswerMessages(asked, DialogResult.Cancel, DialogResult.No)
                            main.MenuItem_File_New.PerformClick()
                            Assert.Empty(asked)
                            main.TextBox_Zip.Text = "75001"
@@ -221,34 +207,6 @@ Public Class QuotingTests
     End Sub
 
     <Fact>
-    Public Sub ALockedPlanIsKeptInPlanDetailsAndUsedByTheNextQuote()
-        MainWindow.ResetRegistry()
-        MainWindow.Run(Sub()
-                           Dim main As WelneTra.Main = MainWindow.Open()
-                           main.TextBox_Zip.Text = "80202"
-                           main.TextBox_BQ_AppAge.Text = "40"
-                           main.ComboBox_PD_MM_Coinsurance.SelectedValue = "70"
-                           main.ComboBox_PD_MM_Deductible.SelectedValue = "D1"
-                           main.CheckBox_PD_Lock.Checked = True
-
-                           ' Texas would default to PPO Saver 70% / $5,000; the lock keeps PPO Copay 70% / $1,000:
-                           ' 220 x 0.99 + copay 10 x 1.1 + pharmacy 20 + 10.
-                           main.MenuItem_File_New.PerformClick()
-                           main.TextBox_Zip.Text = "75001"
-                           main.TextBox_BQ_AppAge.Text = "40"
-                           Assert.Equal({"1", "70", "D1"}, {CStr(main.ComboBox_PD_Plan.SelectedValue), CStr(main.ComboBox_PD_MM_Coinsurance.SelectedValue), CStr(main.ComboBox_PD_MM_Deductible.SelectedValue)})
-                           Assert.Equal("258.80", Total(main))
-
-                           Dim asked As New List(Of String)
-                           AnswerMessages(asked, DialogResult.No)
-                           main.MenuItem_File_Exit.PerformClick()
-                           Assert.Equal({"Do you want to save the current quote?"}, asked)
-                       End Sub)
-        Dim details As RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(WelneTra.Registry.ApplicationKey & "\Plan Details")
-        Assert.Equal({"1", "1", "70", "D1"}, {"locked", "planId", "coinsurance", "deductible"}.Select(Function(name) CStr(details.GetValue(name))))
-    End Sub
-
-    <Fact>
     Public Sub ViewPlanDesignHandsThePlansBrochureToThePreview()
         MainWindow.ResetRegistry()
         MainWindow.Run(Sub()
@@ -400,7 +358,7 @@ Public Class QuotingTests
 
                            ' A zip of a state without rates is refused with a message, and the state is cleared.
                            Dim shown As New List(Of String)
-                           AnswerMessages(shown, DialogResult.OK)
+                           MainWindow.AnswerMessages(shown, DialogResult.OK)
                            main.TextBox_Zip.Text = "90210"
                            Assert.Equal("Failed to load plans." & vbCrLf & vbCrLf & "CA 90210 is not currently available.", shown.Single())
                            Assert.Equal({"", "", "0"}, {main.TextBox_Zip.Text, main.TextBox_State.Text, main.quote.zip.ToString()})

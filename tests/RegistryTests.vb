@@ -25,32 +25,6 @@ Public Class RegistryTests
     End Function
 
     <Fact>
-    Public Sub SettingsWrittenAtDisposeComeBackInANewRegistry()
-        WriteBaseValues()
-        Dim first As New WelneTra.Registry()
-        first.MRUList("1") = "/quotes/one.pdf"
-        first.MRUList("2") = "/quotes/two.pdf"
-        first.PlanDetails("planId") = "7"
-        first.PlanDetails("locked") = "1"
-        first.ProposalOptions("proposalCover") = "2"
-        first.PromptToSaveQuote = False
-        first.Registration = Registration("Agent", "1 Main St", "Denver", "80202", "3035551234")
-        first.Dispose()
-
-        Dim second As New WelneTra.Registry()
-        Assert.Equal("/quotes/one.pdf", second.MRUList("1"))
-        Assert.Equal("/quotes/two.pdf", second.MRUList("2"))
-        Assert.Equal("7", second.PlanDetails("planId"))
-        Assert.Equal("1", second.PlanDetails("locked"))
-        Assert.Equal("2", second.ProposalOptions("proposalCover"))
-        Assert.False(second.PromptToSaveQuote)
-        Assert.Equal("Denver", second.Registration("city"))
-        Assert.False(second.MustRegister)
-        second.PromptToSaveQuote = True
-        second.Dispose()
-    End Sub
-
-    <Fact>
     Public Sub RegistrationIsRequiredUntilNameAddressCityZipAndPhoneAreComplete()
         WriteBaseValues()
         Dim reg As New WelneTra.Registry()

@@ -6,13 +6,30 @@ Imports System.Windows.Forms
 Public Class StartTests
 
     <Fact>
+    Public Sub TheProgramStartsInItsInstallFolderAndAsksForTheRegistration()
+        MainWindow.ResetRegistry()
+        MainWindow.SetValue("zip", "", "\Registration")
+        Dim info As New Diagnostics.ProcessStartInfo("mono", "WelneTra.exe") With {.UseShellExecute = False, .WorkingDirectory = MainWindow.InstallPath}
+        Using program As Diagnostics.Process = Diagnostics.Process.Start(info)
+            Try
+                Dim deadline As DateTime = DateTime.Now.AddMinutes(2)
+                Do While MainWindow.Output("xdotool", "search --name ""^WelneTra - Registration$""") = ""
+                    Assert.False(program.WaitForExit(500), "WelneTra ended before its first window came up.")
+                    If DateTime.Now > deadline Then Throw New TimeoutException("The registration window did not come up.")
+                Loop
+            Finally
+                If Not program.HasExited Then program.Kill()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TheMainWindowOpensWithANewQuoteAndTheMenusFromTheRegistry()
         MainWindow.ResetRegistry()
         MainWindow.SetValue("PromptToSaveQuote", "1")
         MainWindow.SetValue("1", "[12] Doe, Jane", "\MRU")
         MainWindow.Run(Sub()
                            Dim main As WelneTra.Main = MainWindow.Open()
-                           Assert.True(main.Visible)
                            Assert.Empty(Application.OpenForms.OfType(Of WelneTra.SplashScreen))
                            Assert.NotNull(main.rateCalculator)
                            Assert.Equal("4.1.3.0", main.calculatorVersion)

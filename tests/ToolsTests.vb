@@ -25,24 +25,9 @@ Public Class ToolsTests
             End Sub)
     End Sub
 
-    ''' <summary>Answers the message boxes that open with the replies in turn, keeping their texts.</summary>
-    Private Shared Sub AnswerMessages(texts As List(Of String), ParamArray replies() As DialogResult)
-        Dim answering As MainWindow.Timers = Nothing
-        answering = MainWindow.WhenShown(Of Form)(
-            Sub(box)
-                If box.GetType().Name <> "MessageBoxForm" Then Return
-                texts.Add(CStr(box.GetType().GetField("msgbox_text", Instance).GetValue(box)))
-                If texts.Count = replies.Length Then Dim answered As Integer = answering.Count
-                box.DialogResult = replies(texts.Count - 1)
-            End Sub)
-    End Sub
-
     ''' <summary>Serves files (path → content) from 127.0.0.1 on a free port, streamed without a length.</summary>
     Private Shared Function Serve(files As Dictionary(Of String, String), ByRef prefix As String) As HttpListener
-        Dim probe As New Sockets.TcpListener(IPAddress.Loopback, 0)
-        probe.Start()
-        prefix = "http://127.0.0.1:" & CType(probe.LocalEndpoint, IPEndPoint).Port & "/"
-        probe.Stop()
+        prefix = "http://127.0.0.1:" & MainWindow.FreePort() & "/"
         Dim server As New HttpListener()
         server.Prefixes.Add(prefix)
         server.Start()
@@ -157,7 +142,7 @@ Public Class ToolsTests
                            Dim files As New Queue(Of String)({folder & "smith.rtf", folder & "jones.rtf", folder & "smith.rtf"})
                            AnswerFiles(files)
                            Dim asked As New List(Of String)
-                           AnswerMessages(asked, DialogResult.Cancel, DialogResult.No)
+                           MainWindow.AnswerMessages(asked, DialogResult.Cancel, DialogResult.No)
                            main.MenuItem_Tools_MyCoverLetters.PerformClick()
                            Dim letters As WelneTra.MyCoverLetters = Application.OpenForms.OfType(Of WelneTra.MyCoverLetters).Single()
                            Dim editor As RichTextBox = letters.RichTextBox_ProposalMemo
@@ -357,7 +342,7 @@ Public Class ToolsTests
         MainWindow.Run(Sub()
                            Dim main As WelneTra.Main = MainWindow.Open()
                            Dim told As New List(Of String)
-                           AnswerMessages(told, DialogResult.OK)
+                           MainWindow.AnswerMessages(told, DialogResult.OK)
                            Dim shown = MainWindow.WhenShown(Of WelneTra.UpdateDialog)(
                                Sub(update)
                                    Assert.Equal("An update is available", update.Label_Status.Text)

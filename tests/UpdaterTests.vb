@@ -5,15 +5,6 @@
 ''' </summary>
 Public Class UpdaterTests
 
-    Private Shared Function Xdotool(arguments As String) As String
-        Dim info As New Diagnostics.ProcessStartInfo("xdotool", arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True}
-        Using xdo As Diagnostics.Process = Diagnostics.Process.Start(info)
-            Dim output As String = xdo.StandardOutput.ReadToEnd()
-            xdo.WaitForExit()
-            Return output
-        End Using
-    End Function
-
     ''' <summary>
     ''' Runs the Updater in the folder until it ends. Its window and its message boxes share one
     ''' title, so a second window with it is a message box, which Enter answers with OK.
@@ -24,7 +15,7 @@ Public Class UpdaterTests
             Dim deadline As DateTime = DateTime.Now.AddMinutes(2)
             Do Until updater.WaitForExit(500)
                 If DateTime.Now > deadline Then updater.Kill() : Throw New TimeoutException("The Updater did not end.")
-                If Xdotool("search --name ""WelneTra Updater""").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Length > 1 Then Xdotool("key Return")
+                If MainWindow.Output("xdotool", "search --name ""WelneTra Updater""").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Length > 1 Then MainWindow.Output("xdotool", "key Return")
             Loop
         End Using
     End Sub

@@ -1273,28 +1273,80 @@ Partial Public Class Quote
     _revisedDate = unset
     _proposalForms = New Hashtable
 
-    _association = "" : _coinsurance = "" : _deductible = "" : _drCopay = ""
-    _effectiveDate = unset : _lifetimeMaximum = 2 : _planId = 0 : _ppoNetwork = ""
-    _rateGuarantee = 0 : _rxBenefit = "" : _state = "" : _zip = 0
+    _association = ""
+    _coinsurance = ""
+    _deductible = ""
+    _drCopay = ""
+    _effectiveDate = unset
+    _lifetimeMaximum = 2
+    _planId = 0
+    _ppoNetwork = ""
+    _rateGuarantee = 0
+    _rxBenefit = ""
+    _state = ""
+    _zip = 0
 
-    _appAge = 0 : _appDob = unset : _appRateUp = 0 : _appSex = "M" : _appTob = "N" : _appType = "P"
-    _spsAge = 0 : _spsDob = unset : _spsRateUp = 0 : _spsSex = "-" : _spsTob = "N" : _spsType = "P"
+    _appAge = 0
+    _appDob = unset
+    _appRateUp = 0
+    _appSex = "M"
+    _appTob = "N"
+    _appType = "P"
+    _spsAge = 0
+    _spsDob = unset
+    _spsRateUp = 0
+    _spsSex = "-"
+    _spsTob = "N"
+    _spsType = "P"
 
-    _childQuote = 0 : _depCnt = 0 : _depRateUp = 0
-    _depRateUp1 = 0 : _depRateUp2 = 0 : _depRateUp3 = 0 : _depRateUp4 = 0 : _depRateUp5 = 0
-    _depRateUp6 = 0 : _depRateUp7 = 0 : _depRateUp8 = 0 : _depRateUp9 = 0 : _depRateUp10 = 0
-    _depSex = "M" : _depTob = "N"
+    _childQuote = 0
+    _depCnt = 0
+    _depRateUp = 0
+    _depRateUp1 = 0
+    _depRateUp2 = 0
+    _depRateUp3 = 0
+    _depRateUp4 = 0
+    _depRateUp5 = 0
+    _depRateUp6 = 0
+    _depRateUp7 = 0
+    _depRateUp8 = 0
+    _depRateUp9 = 0
+    _depRateUp10 = 0
+    _depSex = "M"
+    _depTob = "N"
 
-    _proposalCover = 0 : _proposalQuote = 0 : _proposalMemoFile = "" : _proposalMemoText = ""
+    _proposalCover = 0
+    _proposalQuote = 0
+    _proposalMemoFile = ""
+    _proposalMemoText = ""
 
-    _lifeInsurance = "N" : _maternity = "N" : _supplementalAccident = "N" : _state_CO_HHC = "N"
-    _state_GA_BMM = "N" : _state_GA_BMT = "N" : _state_GA_HHT = "N" : _state_GA_MDB = "N" : _state_GA_MOB = "N"
-    _state_MS_DSM = "N" : _state_MS_MAM = "N" : _state_MS_MIL = "N" : _state_MS_DAN = "N" : _state_MS_CIM = "N"
+    _lifeInsurance = "N"
+    _maternity = "N"
+    _supplementalAccident = "N"
+    _state_CO_HHC = "N"
+    _state_GA_BMM = "N"
+    _state_GA_BMT = "N"
+    _state_GA_HHT = "N"
+    _state_GA_MDB = "N"
+    _state_GA_MOB = "N"
+    _state_MS_DSM = "N"
+    _state_MS_MAM = "N"
+    _state_MS_MIL = "N"
+    _state_MS_DAN = "N"
+    _state_MS_CIM = "N"
     _state_TX_SMB = "N"
 
-    _ci_salutation = "" : _ci_firstName = "" : _ci_middleInitial = "" : _ci_lastName = ""
-    _ci_address1 = "" : _ci_address2 = "" : _ci_city = ""
-    _ci_phone_a = "" : _ci_phone_b = "" : _ci_phone_c = "" : _ci_email = ""
+    _ci_salutation = ""
+    _ci_firstName = ""
+    _ci_middleInitial = ""
+    _ci_lastName = ""
+    _ci_address1 = ""
+    _ci_address2 = ""
+    _ci_city = ""
+    _ci_phone_a = ""
+    _ci_phone_b = ""
+    _ci_phone_c = ""
+    _ci_email = ""
 
     attachmentInfo = New Hashtable
     attachmentInfo("desc") = ""

@@ -223,11 +223,3 @@ namespace TallComponents.PDF
 		}
 	}
 }
-
-namespace TallComponents.PDF.Layout
-{
-	// Nothing here is used; WelneTra only imports the namespace.
-	public static class Unused
-	{
-	}
-}
