@@ -400,11 +400,12 @@ Public Class ProposalTests
                 Assert.Equal(3, dialogs.Messages.Count)
                 Assert.Contains("Unable to delete currently open quote.", dialogs.Messages(1))
 
-                ' The preview left open is disposed with the window that owns it.
+                ' My Saved Quotes and its preview, left open, are disposed with the main window at the exit.
                 ClickRow(main, list, 0)
                 Click(list.MenuItem_File_PrintPreview)
                 preview = Application.OpenForms.OfType(Of WelneTra.PreviewDialog).Single()
-                Click(list.MenuItem_File_Exit)
+                Click(main.MenuItem_File_Exit)
+                Assert.True(list.IsDisposed)
                 Assert.True(preview.IsDisposed)
             End Sub)
     End Sub

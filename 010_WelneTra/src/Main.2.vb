@@ -175,6 +175,9 @@ Partial Public Class Main
             If Not (previewDialog Is Nothing) Then
                 previewDialog.Dispose()
             End If
+            If Not (mySavedQuotes Is Nothing) Then
+                mySavedQuotes.Dispose()
+            End If
         End If
         MyBase.Dispose(disposing)
     End Sub
