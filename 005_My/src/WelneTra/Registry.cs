@@ -407,10 +407,10 @@ namespace WelneTra
 		public bool ReadValue(RegistryKey ParentKey, string SubKey, string ValueName, ref object Value)
 		{
 			try {
-				// Opens for writing even though it only reads, so a caller without write access to
-				// the key gets false through the catch. A missing key sets Value to "" and returns
-				// false; a missing value returns true with Value null.
-				RegistryKey Folder = ParentKey.OpenSubKey(SubKey, true);
+				// Opens read-only, so a caller with read access to the key can read it. A missing
+				// key sets Value to "" and returns false; a missing value returns true with Value
+				// null.
+				RegistryKey Folder = ParentKey.OpenSubKey(SubKey, false);
 				if (Folder == null) {
 					Value = "";
 					return false;
