@@ -111,7 +111,7 @@ Namespace Updating
         End Function
         Public Function ReadValue(ByVal ParentKey As Microsoft.Win32.RegistryKey, ByVal SubKey As String, ByVal ValueName As String, ByRef Value As Object) As Boolean
             Try
-                Dim SubKeyObject As Microsoft.Win32.RegistryKey = ParentKey.OpenSubKey(SubKey, True)
+                Dim SubKeyObject As Microsoft.Win32.RegistryKey = ParentKey.OpenSubKey(SubKey, False)
                 ' A missing subkey sets Value to "", while an exception returns False and leaves
                 ' Value as it was.
                 If SubKeyObject Is Nothing Then
