@@ -36,7 +36,7 @@ CREATE TABLE rates_plans (
   childQuote TINYINT NOT NULL
 );
 -- Plan 1 has doctor copays and a pharmacy benefit; plans 3 and 7 have neither. Plan 7 is not
--- offered to a single applicant: its plan type prices one life only in types 5 and 7 (Rates.5.vb).
+-- offered to a single applicant: its plan type prices one life only in types 5 and 7 (Rates.Factors.vb).
 INSERT INTO rates_plans VALUES
   (1, 2, 'PPO Copay', 1, 1, 1, 1, 1, 1),
   (3, 2, 'PPO Saver', 2, 1, 1, 1, 1, 0),
