@@ -104,11 +104,11 @@ Partial Public Class Main
             End Try
         Else
             'If the database has been versioned, replace it
-            Dim se_database As New FileInfo(registry.InstallPath & "WelneTra.Rates.mdb")
-            Dim sd_database As New FileInfo(registry.SavedQuotesPath & "WelneTra.Rates.mdb")
+            Dim installedRates As New FileInfo(registry.InstallPath & "WelneTra.Rates.mdb")
+            Dim savedRates As New FileInfo(registry.SavedQuotesPath & "WelneTra.Rates.mdb")
             ' The installed rates database replaces the local copy only when its last write time
             ' is newer. An equal or older install copy leaves the local file in place.
-            If se_database.LastWriteTime > sd_database.LastWriteTime Then
+            If installedRates.LastWriteTime > savedRates.LastWriteTime Then
                 Try : File.Copy(registry.InstallPath & "WelneTra.Rates.mdb", registry.SavedQuotesPath & "WelneTra.Rates.mdb", True)
                 Catch ex As Exception
                     ShowError("115", ex.Message)

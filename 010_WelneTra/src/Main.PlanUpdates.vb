@@ -15,7 +15,7 @@ Partial Public Class Main
 
         Dim planCoinsuranceList As ArrayList
         Dim planCoinsurance As String = ""
-        Dim planCoinsurance1 As Array
+        Dim deductibleCoinsuranceParts As Array
         Dim planDeductibleList As ArrayList
         Dim planDeductible As String = ""
         Dim planDepCnt As Integer
@@ -23,10 +23,10 @@ Partial Public Class Main
         Dim planCoinsuranceDefault As String = Nothing
         Dim planDeductibleDefault As String = Nothing
         Dim planCoinsuranceDeductibleFirst As Array = Nothing
-        Dim planCoinsuranceOneRatePossible As Boolean
-        Dim planDeductibleOneRatePossible As Boolean
+        Dim planCoinsuranceMatched As Boolean
+        Dim planDeductibleMatched As Boolean
         Dim planIsHSA As Boolean
-        Dim planDeductibleCoinsurancePriceList As ArrayList
+        Dim planDeductibleCoinsuranceList As ArrayList
         Dim planDeductibleCoinsuranceMatched As Boolean
 
         Dim planCategoryValue As PlanCategory = parameters.GetPlanCategory(Convert.ToInt32(planId))
@@ -63,8 +63,8 @@ Partial Public Class Main
         initializing = True
 
         If planIsHSA Then
-            planDeductibleCoinsurancePriceList = GetDeductibleAndCoinsuranceOptions(ratesDatabase, IMO, TextBox_State.Text, Convert.ToInt32(planId), "-"c)
-            ComboBox_PD_HSA_DeductibleCoinsurance.DataSource = planDeductibleCoinsurancePriceList
+            planDeductibleCoinsuranceList = GetDeductibleAndCoinsuranceOptions(ratesDatabase, IMO, TextBox_State.Text, Convert.ToInt32(planId), "-"c)
+            ComboBox_PD_HSA_DeductibleCoinsurance.DataSource = planDeductibleCoinsuranceList
             ComboBox_PD_HSA_DeductibleCoinsurance.DisplayMember = "DisplayMember"
             ComboBox_PD_HSA_DeductibleCoinsurance.ValueMember = "ValueMember"
 
@@ -73,21 +73,21 @@ Partial Public Class Main
                 ' HSA values combine both parts as "deductible-coinsurance". For example,
                 ' "2500-80" splits into deductible "2500" (index 0) and coinsurance "80" (index
                 ' 1).
-                planCoinsurance1 = Convert.ToString(ComboBox_PD_HSA_DeductibleCoinsurance.SelectedValue).Split(CType("-", Char))
-                planCoinsurance = planCoinsurance1(1)
-                planDeductible = planCoinsurance1(0)
+                deductibleCoinsuranceParts = Convert.ToString(ComboBox_PD_HSA_DeductibleCoinsurance.SelectedValue).Split(CType("-", Char))
+                planCoinsurance = deductibleCoinsuranceParts(1)
+                planDeductible = deductibleCoinsuranceParts(0)
             End If
 
             planDeductibleCoinsuranceMatched = False
 
             ' The first entry is kept as the fallback. A match needs both parts to be equal.
-            For Each planParameter In planDeductibleCoinsurancePriceList
-                planCoinsurance1 = planParameter.ValueMember.Split(CType("-", Char))
+            For Each planParameter In planDeductibleCoinsuranceList
+                deductibleCoinsuranceParts = planParameter.ValueMember.Split(CType("-", Char))
                 If planCoinsuranceDeductibleFirst Is Nothing Then
-                    planCoinsuranceDeductibleFirst = planCoinsurance1
+                    planCoinsuranceDeductibleFirst = deductibleCoinsuranceParts
                 End If
 
-                If planCoinsurance1(1) = planCoinsurance And planCoinsurance1(0) = planDeductible Then
+                If deductibleCoinsuranceParts(1) = planCoinsurance And deductibleCoinsuranceParts(0) = planDeductible Then
                     planDeductibleCoinsuranceMatched = True
                     Exit For
                 End If
@@ -101,9 +101,9 @@ Partial Public Class Main
 
             ' Read the values back from the combo box so the quote stores exactly the pair that
             ' ended up selected, whether that was the match or the fallback.
-            planCoinsurance1 = Convert.ToString(ComboBox_PD_HSA_DeductibleCoinsurance.SelectedValue).Split(CType("-", Char))
-            planCoinsurance = planCoinsurance1(1)
-            planDeductible = planCoinsurance1(0)
+            deductibleCoinsuranceParts = Convert.ToString(ComboBox_PD_HSA_DeductibleCoinsurance.SelectedValue).Split(CType("-", Char))
+            planCoinsurance = deductibleCoinsuranceParts(1)
+            planDeductible = deductibleCoinsuranceParts(0)
 
             ComboBox_PD_MM_Coinsurance.Enabled = False
             ComboBox_PD_MM_Coinsurance.Visible = False
@@ -138,37 +138,37 @@ Partial Public Class Main
                 planDeductible = CStr(ComboBox_PD_MM_Deductible.SelectedValue)
             End If
 
-            planCoinsuranceOneRatePossible = False
+            planCoinsuranceMatched = False
             For Each planParameter In planCoinsuranceList
                 If planCoinsuranceDefault Is Nothing Then
                     planCoinsuranceDefault = planParameter.ValueMember
                 End If
 
                 If planParameter.ValueMember = planCoinsurance Then
-                    planCoinsuranceOneRatePossible = True
+                    planCoinsuranceMatched = True
                     Exit For
                 End If
             Next
 
-            planDeductibleOneRatePossible = False
+            planDeductibleMatched = False
             For Each planParameter In planDeductibleList
                 If planDeductibleDefault Is Nothing Then
                     planDeductibleDefault = planParameter.ValueMember
                 End If
 
                 If planParameter.ValueMember = planDeductible Then
-                    planDeductibleOneRatePossible = True
+                    planDeductibleMatched = True
                     Exit For
                 End If
             Next
 
-            If planCoinsuranceOneRatePossible Then
+            If planCoinsuranceMatched Then
                 ComboBox_PD_MM_Coinsurance.SelectedValue = planCoinsurance
             Else
                 ComboBox_PD_MM_Coinsurance.SelectedValue = planCoinsuranceDefault
             End If
 
-            If planDeductibleOneRatePossible Then
+            If planDeductibleMatched Then
                 ComboBox_PD_MM_Deductible.SelectedValue = planDeductible
             Else
                 ComboBox_PD_MM_Deductible.SelectedValue = planDeductibleDefault
@@ -474,18 +474,18 @@ Partial Public Class Main
         Dim ppoDefault As String = Nothing
         Dim ppoNetworkDefault As String
         Dim ppoNetworkMatched As Boolean
-        Dim zips As New ArrayList
+        Dim ppoNetworks As New ArrayList
 
         ' The quote's current network is kept if it is still offered for this zip and effective
         ' date. Otherwise the first offered network is used.
         ppoNetworkDefault = quote.ppoNetwork
 
         ' The conversion to Int32 drops leading zeros, so "02134" is passed as 2134. The available
-        ' networks come back in zips.
-        rateCalculator.VerifyZip(Convert.ToInt32(TextBox_Zip.Text), Convert.ToDateTime(ComboBox_EffectiveDate.SelectedValue), zips)
+        ' networks come back in ppoNetworks.
+        rateCalculator.VerifyZip(Convert.ToInt32(TextBox_Zip.Text), Convert.ToDateTime(ComboBox_EffectiveDate.SelectedValue), ppoNetworks)
 
         initializing = True
-        ComboBox_PD_PPO.DataSource = zips
+        ComboBox_PD_PPO.DataSource = ppoNetworks
         ComboBox_PD_PPO.DisplayMember = "DisplayMember"
         ComboBox_PD_PPO.ValueMember = "ValueMember"
         ComboBox_PD_PPO.Enabled = True
@@ -495,12 +495,12 @@ Partial Public Class Main
         End If
 
         ppoNetworkMatched = False
-        For Each z As Parameter In zips
+        For Each network As Parameter In ppoNetworks
             If ppoDefault Is Nothing Then
-                ppoDefault = z.ValueMember
+                ppoDefault = network.ValueMember
             End If
 
-            If ppoNetworkDefault = z.ValueMember Then
+            If ppoNetworkDefault = network.ValueMember Then
                 ppoNetworkMatched = True
                 Exit For
             End If

@@ -418,7 +418,7 @@ Partial Public Class Main
     End Sub
 
     Private Sub QuotePrint()
-        Dim deplist As String
+        Dim coverLetterText As String
         Dim oopMax As Hashtable
         Dim quoteCovers As Byte
         Dim quotePage As Byte
@@ -448,7 +448,7 @@ Partial Public Class Main
                     ' The effective date is copied from the combo into the quote before rates
                     ' are calculated.
                     UpdateQuote("effectiveDate", CStr(ComboBox_EffectiveDate.SelectedValue), False)
-                    deplist = ""
+                    coverLetterText = ""
                     ' On the proposal tab (2), the quote's own cover and page choices are
                     ' used. From any other tab, cover 2 is used and the tab index becomes the
                     ' page. An index of -1 would make Convert.ToByte throw, which the Catch
@@ -464,7 +464,7 @@ Partial Public Class Main
                     quoteResults = rateCalculator.CalculateQuote(quote.Clone, Rates.BreakOuts.Benefits)
                     quotes = rateCalculator.CalculateQuotes(matrixPlansSelected, quote.Clone)
                     oopMax = Plans.GetOopMax(ratesDatabase, IMO, quote.state)
-                    quote.PreviewPDF(quoteResults, quotes, matrixPlansSelected, oopMax, quotePage, quoteCovers, deplist)
+                    quote.PreviewPDF(quoteResults, quotes, matrixPlansSelected, oopMax, quotePage, quoteCovers, coverLetterText)
                     previewDialog.OpenFile(quote.GetCachedFilename, "", 0)
                     ' PreviewPDF writes the cached file, which is then loaded into the preview
                     ' dialog and printed from there.
@@ -483,7 +483,7 @@ Partial Public Class Main
     End Sub
 
     Private Sub QuotePrintPreview()
-        Dim deplist As String
+        Dim coverLetterText As String
         Dim oopMax As Hashtable
         Dim quoteCovers As Byte
         Dim quotePage As Byte
@@ -496,7 +496,7 @@ Partial Public Class Main
             quoteResults = rateCalculator.CalculateQuote(quote.Clone, Rates.BreakOuts.Benefits)
             quotes = rateCalculator.CalculateQuotes(matrixPlansSelected, quote.Clone)
             oopMax = Plans.GetOopMax(ratesDatabase, IMO, quote.state)
-            deplist = ""
+            coverLetterText = ""
             Select Case TabControl_QMA.SelectedIndex
                 Case 2
                     quoteCovers = quote.proposalCover
@@ -506,9 +506,9 @@ Partial Public Class Main
                     quotePage = Convert.ToByte(TabControl_QMA.SelectedIndex)
             End Select
             ' Only with cover 1 does the memo text go into the PDF. For the other covers,
-            ' deplist stays empty.
-            If quoteCovers = 1 Then deplist = quote.proposalMemoText
-            quote.PreviewPDF(quoteResults, quotes, matrixPlansSelected, oopMax, quotePage, quoteCovers, deplist)
+            ' coverLetterText stays empty.
+            If quoteCovers = 1 Then coverLetterText = quote.proposalMemoText
+            quote.PreviewPDF(quoteResults, quotes, matrixPlansSelected, oopMax, quotePage, quoteCovers, coverLetterText)
             Preview(quote.GetCachedFilename, "", 0)
         Catch ex As Exception
             TabControl_QMA.SelectedIndex = 2

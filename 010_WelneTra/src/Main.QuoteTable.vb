@@ -206,9 +206,9 @@ Partial Public Class Main
         End If
 
         ' Total Premiums
-        Dim row2 As New Row(New String() {"Total Premiums", String.Format("{0:f}", premiums("app").Item("subTotalPremium")), String.Format("{0:f}", premiums("sps").Item("subTotalPremium")), String.Format("{0:f}", premiums("dep").Item("subTotalPremium")), String.Format("{0:f}", premiums("total").Item("subTotalPremium"))})
-        row2.Font = prmFont
-        TableModel_Quote.Rows.Add(row2)
+        Dim totalPremiumsRow As New Row(New String() {"Total Premiums", String.Format("{0:f}", premiums("app").Item("subTotalPremium")), String.Format("{0:f}", premiums("sps").Item("subTotalPremium")), String.Format("{0:f}", premiums("dep").Item("subTotalPremium")), String.Format("{0:f}", premiums("total").Item("subTotalPremium"))})
+        totalPremiumsRow.Font = prmFont
+        TableModel_Quote.Rows.Add(totalPremiumsRow)
 
         ' The association fee row appears only for a positive fee. Its label includes the
         ' association name.
@@ -216,28 +216,28 @@ Partial Public Class Main
             TableModel_Quote.Rows.Add(New Row(New String() {String.Format("{0} ({1})", parameters.reverseLookUp("fees").Item("association"), quote.association), "", "", "", String.Format("{0:f}", premiums("fees").Item("association"))}))
         End If
         ' Total Monthly Premium
-        Dim row3 As New Row(New String() {"Total Monthly Premium", "", "", "", String.Format("{0:f}", premiums("total").Item("totalPremium"))})
-        row3.Font = prmFont
-        row3.BackColor = Color.Gainsboro
-        TableModel_Quote.Rows.Add(row3)
+        Dim monthlyPremiumRow As New Row(New String() {"Total Monthly Premium", "", "", "", String.Format("{0:f}", premiums("total").Item("totalPremium"))})
+        monthlyPremiumRow.Font = prmFont
+        monthlyPremiumRow.BackColor = Color.Gainsboro
+        TableModel_Quote.Rows.Add(monthlyPremiumRow)
 
         ' This empty row is a visual spacer before the application fee.
         TableModel_Quote.Rows.Add(New Row(New String() {}))
         TableModel_Quote.Rows.Add(New Row(New String() {parameters.reverseLookUp("fees").Item("application"), "", "", "", String.Format("{0:f}", premiums("fees").Item("application"))}))
         ' Only this row is prefixed with "$". The other amounts use "{0:f}" without a symbol; for
         ' example, 123.5 shows as 123.50 when the culture uses two decimal digits.
-        Dim row5 As New Row(New String() {"1st Month's Total Remittance", "", "", "", String.Format("${0:f}", premiums("total").Item("1stMonthPremium"))})
-        row5.Font = prmFont
-        TableModel_Quote.Rows.Add(row5)
+        Dim remittanceRow As New Row(New String() {"1st Month's Total Remittance", "", "", "", String.Format("${0:f}", premiums("total").Item("1stMonthPremium"))})
+        remittanceRow.Font = prmFont
+        TableModel_Quote.Rows.Add(remittanceRow)
 
         ' The same dependant rate-up test as above, with the same And/Or precedence and the same
         ' overflow limits. When it holds, this footnote explains the "*" marker.
         If quote.depCnt > 0 And Convert.ToInt32(CByte(quote.depRateUp1 + quote.depRateUp2)) + Convert.ToInt32(CByte(quote.depRateUp3 + quote.depRateUp4)) + Convert.ToInt32(CByte(quote.depRateUp5 + quote.depRateUp6)) + Convert.ToInt32(CByte(quote.depRateUp7 + quote.depRateUp8)) +
                         Convert.ToInt32(CByte(quote.depRateUp9 + quote.depRateUp10)) > 0 Then
             TableModel_Quote.Rows.Add(New Row(New String() {}))
-            Dim row4 As New Row(New String() {"* Dependent Rate Up(s)", "", "", "", ""})
-            row4.Font = prmFont
-            TableModel_Quote.Rows.Add(row4)
+            Dim rateUpRow As New Row(New String() {"* Dependent Rate Up(s)", "", "", "", ""})
+            rateUpRow.Font = prmFont
+            TableModel_Quote.Rows.Add(rateUpRow)
             Dim tb As TextBox
             Dim depText As String
             ' i is a Byte, so depCnt must stay within 0..255. When depCnt is 0 the loop does not

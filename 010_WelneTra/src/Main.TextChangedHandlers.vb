@@ -579,14 +579,14 @@ Partial Public Class Main
             If Not st Is Nothing Then
 
                 Dim zipExists As Boolean = rateCalculator.VerifyZipExists(zp)
-                Dim zipList As ArrayList = Nothing
-                Dim verifyZip2 As Boolean = rateCalculator.VerifyZip(zp, Convert.ToDateTime(ComboBox_EffectiveDate.SelectedValue), zipList)
+                Dim ppoNetworks As ArrayList = Nothing
+                Dim zipExistsForEffectiveDate As Boolean = rateCalculator.VerifyZip(zp, Convert.ToDateTime(ComboBox_EffectiveDate.SelectedValue), ppoNetworks)
 
                 If Not zipExists Then
                     ShowError("102", String.Format("{0} {1} is not currently available.", st, zp))
                     DisablePlanOptions()
                     ClearStateZip()
-                ElseIf Not verifyZip2 Then
+                ElseIf Not zipExistsForEffectiveDate Then
                     ShowError("102", String.Format("{0} {1} is not currently available for the selected effective date.", st, zp))
                     DisablePlanOptions()
                     ClearStateZip()
@@ -670,54 +670,54 @@ Partial Public Class Main
     ''' </summary>
     Private Sub ToggleStateBenefits(ByVal state As String, ByVal showHideMode As ShowOrHide)
 
-        Dim state1 As Boolean
+        Dim showBenefits As Boolean
 
         If showHideMode = ShowOrHide.Hide Then
-            state1 = False
+            showBenefits = False
         Else
-            state1 = True
+            showBenefits = True
         End If
 
         If administrativeOverride Then
 
             Select Case state
                 Case "CO"
-                    GroupBox_CO_Benefits.Visible = state1
-                    ComboBox_CO_HHC.Enabled = state1
+                    GroupBox_CO_Benefits.Visible = showBenefits
+                    ComboBox_CO_HHC.Enabled = showBenefits
                 Case "GA"
-                    GroupBox_GA_Benefits.Visible = state1
-                    ComboBox_GA_BMM.Enabled = state1
-                    ComboBox_GA_BMT.Enabled = state1
-                    ComboBox_GA_HHT.Enabled = state1
-                    ComboBox_GA_MDB.Enabled = state1
-                    ComboBox_GA_MOB.Enabled = state1
+                    GroupBox_GA_Benefits.Visible = showBenefits
+                    ComboBox_GA_BMM.Enabled = showBenefits
+                    ComboBox_GA_BMT.Enabled = showBenefits
+                    ComboBox_GA_HHT.Enabled = showBenefits
+                    ComboBox_GA_MDB.Enabled = showBenefits
+                    ComboBox_GA_MOB.Enabled = showBenefits
                 Case "MS"
-                    GroupBox_MS_Benefits.Visible = state1
-                    ComboBox_MS_DSM.Enabled = state1
-                    ComboBox_MS_MAM.Enabled = state1
-                    ComboBox_MS_MIL.Enabled = state1
-                    ComboBox_MS_DAN.Enabled = state1
-                    ComboBox_MS_CIM.Enabled = state1
+                    GroupBox_MS_Benefits.Visible = showBenefits
+                    ComboBox_MS_DSM.Enabled = showBenefits
+                    ComboBox_MS_MAM.Enabled = showBenefits
+                    ComboBox_MS_MIL.Enabled = showBenefits
+                    ComboBox_MS_DAN.Enabled = showBenefits
+                    ComboBox_MS_CIM.Enabled = showBenefits
                 Case "TX"
-                    GroupBox_TX_Benefits.Visible = state1
-                    ComboBox_TX_SMB.Enabled = state1
+                    GroupBox_TX_Benefits.Visible = showBenefits
+                    ComboBox_TX_SMB.Enabled = showBenefits
                 Case ""
-                    GroupBox_CO_Benefits.Visible = state1
-                    ComboBox_CO_HHC.Enabled = state1
-                    GroupBox_GA_Benefits.Visible = state1
-                    ComboBox_GA_BMM.Enabled = state1
-                    ComboBox_GA_BMT.Enabled = state1
-                    ComboBox_GA_HHT.Enabled = state1
-                    ComboBox_GA_MDB.Enabled = state1
-                    ComboBox_GA_MOB.Enabled = state1
-                    GroupBox_MS_Benefits.Visible = state1
-                    ComboBox_MS_DSM.Enabled = state1
-                    ComboBox_MS_MAM.Enabled = state1
-                    ComboBox_MS_MIL.Enabled = state1
-                    ComboBox_MS_DAN.Enabled = state1
-                    ComboBox_MS_CIM.Enabled = state1
-                    GroupBox_TX_Benefits.Visible = state1
-                    ComboBox_TX_SMB.Enabled = state1
+                    GroupBox_CO_Benefits.Visible = showBenefits
+                    ComboBox_CO_HHC.Enabled = showBenefits
+                    GroupBox_GA_Benefits.Visible = showBenefits
+                    ComboBox_GA_BMM.Enabled = showBenefits
+                    ComboBox_GA_BMT.Enabled = showBenefits
+                    ComboBox_GA_HHT.Enabled = showBenefits
+                    ComboBox_GA_MDB.Enabled = showBenefits
+                    ComboBox_GA_MOB.Enabled = showBenefits
+                    GroupBox_MS_Benefits.Visible = showBenefits
+                    ComboBox_MS_DSM.Enabled = showBenefits
+                    ComboBox_MS_MAM.Enabled = showBenefits
+                    ComboBox_MS_MIL.Enabled = showBenefits
+                    ComboBox_MS_DAN.Enabled = showBenefits
+                    ComboBox_MS_CIM.Enabled = showBenefits
+                    GroupBox_TX_Benefits.Visible = showBenefits
+                    ComboBox_TX_SMB.Enabled = showBenefits
             End Select
 
         End If

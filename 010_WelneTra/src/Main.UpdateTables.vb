@@ -36,7 +36,7 @@ Partial Public Class Main
             initializing = True
         End If
 
-        Dim coinsurance As String
+        Dim deductible As String
         Dim category As PlanCategory
 
         Dim planId As String = ComboBox_PD_Plan.SelectedValue
@@ -45,9 +45,9 @@ Partial Public Class Main
         If category = PlanCategory.HSA Or category = PlanCategory.NonHSA Then
             ' Only the part before the first hyphen is used as the deductible key; a looked-up
             ' value of 5000 gives 24 months, 4999 gives 12.
-            coinsurance = ComboBox_PD_HSA_DeductibleCoinsurance.SelectedValue.Split("-"c).GetValue(0).ToString
+            deductible = ComboBox_PD_HSA_DeductibleCoinsurance.SelectedValue.Split("-"c).GetValue(0).ToString
             ' 12-24 Rate Guarantee based on Deductible and HSA
-            If parameters.valueLookUp("deductible").Item(coinsurance) >= 5000 Then
+            If parameters.valueLookUp("deductible").Item(deductible) >= 5000 Then
                 ComboBox_OB_RateGuarantee.SelectedValue = "24"
             Else
                 ComboBox_OB_RateGuarantee.SelectedValue = "12"
@@ -69,8 +69,8 @@ Partial Public Class Main
                     ComboBox_OB_RateGuarantee.Enabled = True
                     ' Here the multi-member deductible decides the default, although the user may
                     ' still change it since the combo stays enabled.
-                    coinsurance = ComboBox_PD_MM_Deductible.SelectedValue.Split("-"c).GetValue(0).ToString
-                    If parameters.valueLookUp("deductible").Item(coinsurance) >= 5000 Then
+                    deductible = ComboBox_PD_MM_Deductible.SelectedValue.Split("-"c).GetValue(0).ToString
+                    If parameters.valueLookUp("deductible").Item(deductible) >= 5000 Then
                         ComboBox_OB_RateGuarantee.SelectedValue = "24"
                     Else
                         ComboBox_OB_RateGuarantee.SelectedValue = "12"
@@ -294,13 +294,13 @@ Partial Public Class Main
         ' Coinsurance Row [x]
 
         Dim matrixPlans As New Collections.Hashtable
-        Dim matrixCoinsurance As New Collections.Hashtable
+        Dim matrixDeductibles As New Collections.Hashtable
 
         Dim planRow As Row
 
         Dim planCell As Cell
 
-        Dim imoColumn As CheckBoxColumn
+        Dim selectColumn As CheckBoxColumn
         Dim planColumn As TextColumn
         Dim coinsuranceColumn As TextColumn
         Dim deductibleColumn As Column
@@ -314,7 +314,7 @@ Partial Public Class Main
         ' Deductible sort values are read back into this Byte, so they must also lie in 0 to 255.
         Dim deductible As Byte
 
-        Dim hashCoinsurance As New Collections.Hashtable 'contains deductible keys, amount values
+        Dim hashDeductible As New Collections.Hashtable 'contains deductible keys, amount values
         Dim listDeductible As New Collections.ArrayList 'contains deductible amounts (sorted ascending by value)
         Dim listPlanId As New ArrayList
 
@@ -346,7 +346,7 @@ Partial Public Class Main
             For Each coinsuranceId In matrixPlansAvailable(planId).Keys
                 For Each deductibleId In matrixPlansAvailable(planId).Item(coinsuranceId).Keys
                     ' used to get list of all deductible options for all plans (may be different for each plan)
-                    If Not matrixCoinsurance.ContainsKey(deductibleId) Then matrixCoinsurance.Add(deductibleId, Nothing)
+                    If Not matrixDeductibles.ContainsKey(deductibleId) Then matrixDeductibles.Add(deductibleId, Nothing)
                 Next
             Next
         Next
@@ -354,20 +354,20 @@ Partial Public Class Main
         listPlanId.Sort()
 
         ' sets coinsurance hashtable and sorts list by removing duplicates and also sorting
-        For Each deductibleId In matrixCoinsurance.Keys
+        For Each deductibleId In matrixDeductibles.Keys
             ' Deductible sort values must also be unique across all deductible ids, or Add throws.
-            hashCoinsurance.Add(parameters.sortingLookUp("deductible").Item(deductibleId), deductibleId) ' contains list of deductible values for each combo key
+            hashDeductible.Add(parameters.sortingLookUp("deductible").Item(deductibleId), deductibleId) ' contains list of deductible values for each combo key
             listDeductible.Add(parameters.sortingLookUp("deductible").Item(deductibleId)) ' list of values used for sorting # table columns
         Next
         listDeductible.Sort() 'Sorts list
 
         ' checkbox checked if plan selected
-        imoColumn = New CheckBoxColumn("Select", 15)
-        imoColumn.Alignment = ColumnAlignment.Center
-        imoColumn.Editable = True
-        imoColumn.Sortable = False
-        imoColumn.Renderer = New XPTable.Renderers.CheckBoxCellRenderer
-        ColumnModel_Matrix.Columns.Add(imoColumn)
+        selectColumn = New CheckBoxColumn("Select", 15)
+        selectColumn.Alignment = ColumnAlignment.Center
+        selectColumn.Editable = True
+        selectColumn.Sortable = False
+        selectColumn.Renderer = New XPTable.Renderers.CheckBoxCellRenderer
+        ColumnModel_Matrix.Columns.Add(selectColumn)
 
         ' Each Row Contains Plan Name, then Coinsurance Name, and then Premium Total Columns
         ' Add colunn to label plan name (can add tooltip) (move to the beginning)
@@ -390,7 +390,7 @@ Partial Public Class Main
         For Each deductible In listDeductible
             ' Header text comes from the deductible id for this sort value, so columns run in
             ' ascending sort order.
-            deductibleColumn = New TextColumn(parameters.reverseLookUp("deductible").Item(hashCoinsurance(deductible)), 50)
+            deductibleColumn = New TextColumn(parameters.reverseLookUp("deductible").Item(hashDeductible(deductible)), 50)
             deductibleColumn.Alignment = ColumnAlignment.Right
             deductibleColumn.Editable = False
             deductibleColumn.Enabled = True
@@ -437,15 +437,15 @@ Partial Public Class Main
                     If planPremiumTotals(planId).ContainsKey(coinsuranceId) Then
                         ' Columns are the union of deductibles over all plans, so a plan may lack
                         ' some; those cells show "-" with no tag.
-                        If planPremiumTotals(planId).Item(coinsuranceId).ContainsKey(hashCoinsurance(deductible)) Then
+                        If planPremiumTotals(planId).Item(coinsuranceId).ContainsKey(hashDeductible(deductible)) Then
                             planCell.Enabled = True
                             ' formats the cell text and color
                             ' current plan and coinsurance has a *
                             ' all plans and coinsurance (including codeductible for current plan have a backcolor and text that results from valid premium total)
-                            planCell.Tag = planId & "-" & coinsuranceId & "-" & hashCoinsurance(deductible)
+                            planCell.Tag = planId & "-" & coinsuranceId & "-" & hashDeductible(deductible)
                             ' "{0:f}" is fixed-point in the current culture, e.g. 1234.5 becomes
                             ' "1234.50" under en-US.
-                            planCell.Text = String.Format("{0:f}", planPremiumTotals(planId).Item(coinsuranceId).Item(hashCoinsurance(deductible)))
+                            planCell.Text = String.Format("{0:f}", planPremiumTotals(planId).Item(coinsuranceId).Item(hashDeductible(deductible)))
                             planCell.ToolTipText = "Double-click any premium total to change quote to that plan"
                         Else
                             planCell.Text = "-"
@@ -460,7 +460,7 @@ Partial Public Class Main
                     If planPremiumTotals(planId).ContainsKey(coinsuranceId) _
                     And (quote.planId.ToString = planId _
                     And quote.coinsurance = coinsuranceId _
-                    And quote.deductible = hashCoinsurance(deductible)) Then
+                    And quote.deductible = hashDeductible(deductible)) Then
                         planCell.BackColor = parameters.backColorCurrentPlanCoi
                     End If
 

@@ -144,11 +144,11 @@ Partial Public Class Main
     Private Sub SelectedIndexChanged_ComboBox_BQ_AppSex_SpsSex_DepSex(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox_BQ_SpsSex.SelectedIndexChanged, ComboBox_BQ_AppSex.SelectedIndexChanged, ComboBox_CQ_DepSex.SelectedIndexChanged
         If initializing Then Exit Sub
         Dim sex As ComboBox = sender
-        Dim quoteShouldBeAsFamily As Boolean
-        Dim quoteIsNowAsIndividual As Boolean = False
+        Dim hadSpouse As Boolean
+        Dim hasSpouse As Boolean = False
         ' Read from the quote before any update below, so this reflects whether a spouse was
         ' present before this change.
-        If quote.spsSex <> "-" Then quoteShouldBeAsFamily = True Else quoteShouldBeAsFamily = False
+        If quote.spsSex <> "-" Then hadSpouse = True Else hadSpouse = False
         ' The combos below may be changed in code, which raises this handler again; the flag makes
         ' those nested calls return at once. It must be cleared before UpdatePlan and the other
         ' refreshes run.
@@ -167,9 +167,7 @@ Partial Public Class Main
             UpdateQuote("depSex", ComboBox_CQ_DepSex.SelectedValue, False)
         ElseIf sex Is ComboBox_BQ_SpsSex Then
             If ComboBox_BQ_SpsSex.SelectedValue <> "-" Then
-                ' Despite its name, this flag is True when a spouse sex is chosen and False when
-                ' the spouse is set to "-".
-                quoteIsNowAsIndividual = True
+                hasSpouse = True
                 If ComboBox_BQ_SpsSex.SelectedValue = ComboBox_BQ_AppSex.SelectedValue Then
                     If ComboBox_BQ_SpsSex.SelectedValue = "M" Then ComboBox_BQ_AppSex.SelectedValue = "F" Else ComboBox_BQ_AppSex.SelectedValue = "M"
                     UpdateQuote("appSex", ComboBox_BQ_AppSex.SelectedValue, True)
@@ -188,20 +186,20 @@ Partial Public Class Main
                     End If
                 End If
             Else
-                quoteIsNowAsIndividual = False
+                hasSpouse = False
                 TextBox_BQ_SpsAge.Text = ""
                 UpdateQuote("spsAge", 0, True)
             End If
             ' The third argument is True only when a spouse present before has just been set to
             ' "-".
-            UpdateQuote("spsSex", ComboBox_BQ_SpsSex.SelectedValue, (quoteShouldBeAsFamily And Not quoteIsNowAsIndividual))
+            UpdateQuote("spsSex", ComboBox_BQ_SpsSex.SelectedValue, (hadSpouse And Not hasSpouse))
         End If
         initializing = False
         ' This is an exclusive-or of the two flags: UpdatePlan runs when exactly one is True,
         ' otherwise only life insurance, maternity and state benefits are refreshed. The second
         ' flag changes only in the spouse branch, so an applicant or dependent change on a quote
         ' that already has a spouse also runs UpdatePlan.
-        If (quoteShouldBeAsFamily And Not quoteIsNowAsIndividual) Or (Not quoteShouldBeAsFamily And quoteIsNowAsIndividual) Then
+        If (hadSpouse And Not hasSpouse) Or (Not hadSpouse And hasSpouse) Then
             UpdatePlan()
         Else
             UpdateLifeInsurance()
@@ -338,14 +336,14 @@ Partial Public Class Main
             End If
         ElseIf option_ Is ComboBox_PD_HSA_DeductibleCoinsurance Then
             ' The value holds deductible and coinsurance separated by "-": "2500-20" gives
-            ' deductible "2500" and coinsurance "20". A value without "-" makes cde(1) throw.
-            Dim cde As Array = Convert.ToString(ComboBox_PD_HSA_DeductibleCoinsurance.SelectedValue).Split("-"c)
-            UpdateQuote("coinsurance", cde(1), True)
-            UpdateQuote("deductible", cde(0), False)
+            ' deductible "2500" and coinsurance "20". A value without "-" makes deductibleCoinsurance(1) throw.
+            Dim deductibleCoinsurance As Array = Convert.ToString(ComboBox_PD_HSA_DeductibleCoinsurance.SelectedValue).Split("-"c)
+            UpdateQuote("coinsurance", deductibleCoinsurance(1), True)
+            UpdateQuote("deductible", deductibleCoinsurance(0), False)
             UpdateRateGuarantee()
             If CheckBox_PD_Lock.Checked Then
-                registry.PlanDetails.Item("coinsurance") = cde(1)
-                registry.PlanDetails.Item("deductible") = cde(0)
+                registry.PlanDetails.Item("coinsurance") = deductibleCoinsurance(1)
+                registry.PlanDetails.Item("deductible") = deductibleCoinsurance(0)
             End If
         End If
     End Sub
@@ -374,7 +372,7 @@ Partial Public Class Main
                     Exit Sub
                 Else
                     UpdateQuote("effectiveDate", ComboBox_EffectiveDate.SelectedValue, False)
-                    Dim old As Integer = 0
+                    Dim age As Integer = 0
                     ' Ages are recalculated only on the basic-quote tab.
                     If TabControl_BQCQ.SelectedIndex = 0 Then ' if the prospective ages have been changed due to this change in effective date, change the ages here.
                         Dim newDate As Date = Convert.ToDateTime(ComboBox_EffectiveDate.SelectedValue)
@@ -384,15 +382,15 @@ Partial Public Class Main
                             ' Age at the effective date is the year difference, minus one if the
                             ' birthday has not yet been reached. For example, born in June with an
                             ' effective date in March, 40 years apart gives 39.
-                            old = (newDate.Year() - dob.Year())
-                            If (newDate.Month() < dob.Month()) Or (newDate.Month() = dob.Month() And newDate.Day() < dob.Day()) Then old -= 1
-                            TextBox_BQ_AppAge.Text = old.ToString() ' set the new age
+                            age = (newDate.Year() - dob.Year())
+                            If (newDate.Month() < dob.Month()) Or (newDate.Month() = dob.Month() And newDate.Day() < dob.Day()) Then age -= 1
+                            TextBox_BQ_AppAge.Text = age.ToString() ' set the new age
                         End If
                         If Not ComboBox_BQ_SpsSex.Text = "-" Then ' update the spouse's age
                             dob = Convert.ToDateTime(DateTimePicker_BQ_SpsDob.Text)
-                            old = (newDate.Year() - dob.Year())
-                            If (newDate.Month() < dob.Month()) Or (newDate.Month() = dob.Month() And newDate.Day() < dob.Day()) Then old -= 1
-                            TextBox_BQ_SpsAge.Text = old.ToString() ' set the new age
+                            age = (newDate.Year() - dob.Year())
+                            If (newDate.Month() < dob.Month()) Or (newDate.Month() = dob.Month() And newDate.Day() < dob.Day()) Then age -= 1
+                            TextBox_BQ_SpsAge.Text = age.ToString() ' set the new age
                         End If
                     End If
                 End If
