@@ -12,7 +12,7 @@ Partial Public Class Rates
         Dim qDate As String = quote.effectiveDate
         Dim dt As DateTime = Convert.ToDateTime(quote.effectiveDate)
         Dim applicantTier As String = GetFamilyType(familySize)
-        Dim locality As PlanCategory = parameters.GetPlanCategory(quote.planId)
+        Dim category As PlanCategory = parameters.GetPlanCategory(quote.planId)
         Dim defaultState As String = "XX"
         For Each dk As String In cache("coinsurance").Keys
             keys.Add(dk)
@@ -24,15 +24,15 @@ Partial Public Class Rates
         Dim date1 As String
         For Each date1 In keys
             If Convert.ToDateTime(date1) <= dt Then
-                If Not state("coinsurance").Item(date1).Item(locality.ToString) Is Nothing Then
-                    If Not state("coinsurance").Item(date1).Item(locality.ToString).Item(quote.state) Is Nothing Then
+                If Not state("coinsurance").Item(date1).Item(category.ToString) Is Nothing Then
+                    If Not state("coinsurance").Item(date1).Item(category.ToString).Item(quote.state) Is Nothing Then
                         qDate = date1
                         defaultState = quote.state
                         ' Stop at the first date on or before the start date that has a row for
                         ' this category. The quote's own state is preferred over the "XX" default
                         ' region.
                         Exit For
-                    ElseIf Not state("coinsurance").Item(date1).Item(locality.ToString).Item("XX") Is Nothing Then
+                    ElseIf Not state("coinsurance").Item(date1).Item(category.ToString).Item("XX") Is Nothing Then
                         qDate = date1
                         defaultState = "XX"
                         Exit For
@@ -42,12 +42,12 @@ Partial Public Class Rates
         Next
         ' If no date matched, qDate stays the quote's effective date and defaultState stays "XX".
         ' PPO2 always gets factor 1. PPO1 always reads tier "I", whatever the family size.
-        If locality = PlanCategory.PPO2 Then
+        If category = PlanCategory.PPO2 Then
             coinsurance = 1
-        ElseIf locality = PlanCategory.PPO1 Then
-            coinsurance = cache("coinsurance").Item(qDate).Item(locality.ToString).Item("I").Item(defaultState).Item(quote.coinsurance).Item(deductible)
+        ElseIf category = PlanCategory.PPO1 Then
+            coinsurance = cache("coinsurance").Item(qDate).Item(category.ToString).Item("I").Item(defaultState).Item(quote.coinsurance).Item(deductible)
         Else
-            coinsurance = cache("coinsurance").Item(qDate).Item(locality.ToString).Item(applicantTier).Item(defaultState).Item(quote.coinsurance).Item(deductible)
+            coinsurance = cache("coinsurance").Item(qDate).Item(category.ToString).Item(applicantTier).Item(defaultState).Item(quote.coinsurance).Item(deductible)
         End If
         Return coinsurance
     End Function

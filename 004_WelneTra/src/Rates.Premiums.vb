@@ -131,17 +131,17 @@ Partial Public Class Rates
         appPharmPremEx1 = Math.Round(appPharmPremEx1, 2, MidpointRounding.AwayFromZero)
 
         ' set maternity rate
-        Dim materntiyPremium As Decimal = 0
+        Dim maternityPremium As Decimal = 0
         ' Maternity applies only to a female applicant on a non-child quote. It uses the guarantee
         ' and trend factors but not the area, discount or state factors.
         If quoteData.childQuote = 0 And quoteData.appSex = "F" Then
-            materntiyPremium = maternityFactor
-            materntiyPremium *= appRiskFactor
-            materntiyPremium *= tobaccoRateUp
-            materntiyPremium *= rateGuaranteeFactor
-            materntiyPremium *= appRateUp
-            materntiyPremium *= trendFactor
-            materntiyPremium = Math.Round(materntiyPremium, 2, MidpointRounding.AwayFromZero)
+            maternityPremium = maternityFactor
+            maternityPremium *= appRiskFactor
+            maternityPremium *= tobaccoRateUp
+            maternityPremium *= rateGuaranteeFactor
+            maternityPremium *= appRateUp
+            maternityPremium *= trendFactor
+            maternityPremium = Math.Round(maternityPremium, 2, MidpointRounding.AwayFromZero)
         End If
 
         'Calculate CO HHC fees
@@ -192,7 +192,7 @@ Partial Public Class Rates
         ' A member whose discounted base premium is not above zero gets a subtotal of 0, even if
         ' their fees or riders are nonzero.
         If appPremEx2 > 0 Then
-            appTotalPrem = Math.Round(appPremEx2 + appCopayPremEx1 + appPharmPremEx1 + materntiyPremium + appHHfee + appDSMfee + appMAMfee + appMILfee + appMBfee + appDBfee + appOdds, 2, MidpointRounding.AwayFromZero)
+            appTotalPrem = Math.Round(appPremEx2 + appCopayPremEx1 + appPharmPremEx1 + maternityPremium + appHHfee + appDSMfee + appMAMfee + appMILfee + appMBfee + appDBfee + appOdds, 2, MidpointRounding.AwayFromZero)
         End If
 
         ' set variables for spouse premiums
@@ -213,16 +213,16 @@ Partial Public Class Rates
         spsPharmBnft = Math.Round(spsPharmBnft, 2, MidpointRounding.AwayFromZero)
 
         ' set maternity rate
-        Dim materntiyPremiumSps As Decimal = 0
+        Dim maternityPremiumSps As Decimal = 0
         ' Spouse maternity follows the same rule as the applicant, keyed on the spouse's sex.
         If quoteData.childQuote = 0 And quoteData.spsSex = "F" Then
-            materntiyPremiumSps = maternityFactor
-            materntiyPremiumSps *= spsRiskFactor
-            materntiyPremiumSps *= tobaccoRateUpSps
-            materntiyPremiumSps *= rateGuaranteeFactor
-            materntiyPremiumSps *= spsRateUp
-            materntiyPremiumSps *= trendFactor
-            materntiyPremiumSps = Math.Round(materntiyPremiumSps, 2, MidpointRounding.AwayFromZero)
+            maternityPremiumSps = maternityFactor
+            maternityPremiumSps *= spsRiskFactor
+            maternityPremiumSps *= tobaccoRateUpSps
+            maternityPremiumSps *= rateGuaranteeFactor
+            maternityPremiumSps *= spsRateUp
+            maternityPremiumSps *= trendFactor
+            maternityPremiumSps = Math.Round(maternityPremiumSps, 2, MidpointRounding.AwayFromZero)
         End If
 
         'Calculate CO HHC fees
@@ -269,7 +269,7 @@ Partial Public Class Rates
         ' set variable for total of spouse
         Dim spsTotalPrem As Double = 0
         If spsPremEx2 > 0 Then
-            spsTotalPrem = Math.Round(spsPremEx2 + spsDrCopay + spsPharmBnft + materntiyPremiumSps + spsHHfee + spsDSMfee + spsMAMfee + spsMILfee + spsMBfee + spsDBfee + spsOdds, 2, MidpointRounding.AwayFromZero)
+            spsTotalPrem = Math.Round(spsPremEx2 + spsDrCopay + spsPharmBnft + maternityPremiumSps + spsHHfee + spsDSMfee + spsMAMfee + spsMILfee + spsMBfee + spsDBfee + spsOdds, 2, MidpointRounding.AwayFromZero)
         End If
 
         ' set variables for dependent premiums
@@ -354,14 +354,14 @@ Partial Public Class Rates
         If breakOutMode = BreakOuts.Include Then
             'break out the main premium choices
             retval("app").Add("basePremium", appPremEx2 + appCopayPremEx1 + appPharmPremEx1)
-            retval("app").Add("maternity", materntiyPremium)
+            retval("app").Add("maternity", maternityPremium)
             retval("app").Add("lifeInsurance", factors("app")("lifeInsurance"))
             retval("app").Add("lifetimeMaximum", factors("app")("lifetimeMaximum"))
             retval("app").Add("supplementalAccident", factors("app")("supplementalAccident"))
             retval("app").Add("subTotalPremium", appTotalPrem)
 
             retval("sps").Add("basePremium", spsPremEx2 + spsDrCopay + spsPharmBnft)
-            retval("sps").Add("maternity", materntiyPremiumSps)
+            retval("sps").Add("maternity", maternityPremiumSps)
             retval("sps").Add("lifeInsurance", factors("sps")("lifeInsurance"))
             retval("sps").Add("lifetimeMaximum", factors("sps")("lifetimeMaximum"))
             retval("sps").Add("supplementalAccident", factors("sps")("supplementalAccident"))
@@ -380,7 +380,7 @@ Partial Public Class Rates
 
         ' set total by lifeinsurance added together for all members
         retval("total").Add("basePremium", appPremEx2 + spsPremEx2 + depPremEx2 + appCopayPremEx1 + spsDrCopay + depDrCopay + appPharmPremEx1 + spsPharmBnft + depPharmBnft)
-        retval("total").Add("maternity", materntiyPremium + materntiyPremiumSps)
+        retval("total").Add("maternity", maternityPremium + maternityPremiumSps)
         ' The dependent rider amounts here are read back from the dependent breakout written in
         ' the Include block above.
         retval("total").Add("lifeInsurance", factors("app")("lifeInsurance") + factors("sps")("lifeInsurance") + retval("dep")("lifeInsurance"))

@@ -304,9 +304,7 @@ Partial Public Class PDF
 
         Next key
 
-        Dim p% = 0
-
-        ' Maps each plan's sort rank back to its name. Ranks must be unique, or Hashtable.Add
+        ' Maps each plan's sort rank back to its id. Ranks must be unique, or Hashtable.Add
         ' throws. They are also read back as Byte, so they must fit 0 to 255.
         Dim sortedPlanPremiumsKeys As New Hashtable
         Dim sortedPlanIds As New ArrayList
@@ -332,13 +330,13 @@ Partial Public Class PDF
         ' Plans print in ascending sort rank, not in the order of the input table.
         For Each sortedPlanId As Byte In sortedPlanIds
 
-            Dim planName As String = sortedPlanPremiumsKeys(sortedPlanId)
+            Dim planId As String = sortedPlanPremiumsKeys(sortedPlanId)
 
             'Handle Major Medical Plans
-            If parameters.GetPlanCategory(planName) = PlanCategory.MajorMedical Then
+            If parameters.GetPlanCategory(planId) = PlanCategory.MajorMedical Then
 
                 'Set the plan name
-                pdf.Pages(0).Fields("MMPlanType" & mmIndex).Value = parameters.pdfLookUp("planName").Item(planName)
+                pdf.Pages(0).Fields("MMPlanType" & mmIndex).Value = parameters.pdfLookUp("planName").Item(planId)
                 ' Layout example: a plan starting at index 0 has its name in MMPlanType0 and
                 ' its coinsurance headers in MMCoinsuranceA0 and B0. Three deductibles fill
                 ' rows 1 to 3. The index then ends at 4, and the spacer makes it 5 for the
@@ -359,7 +357,7 @@ Partial Public Class PDF
                 Dim coinsurance As ArrayList = New ArrayList
 
                 'The plan exists, we will add the data.
-                For Each [type] As String In planPremiums(planName).Keys
+                For Each [type] As String In planPremiums(planId).Keys
 
                     If Not matrixCoinsurance.ContainsKey([type]) Then
                         matrixCoinsurance.Add([type], vbNullString)
@@ -396,7 +394,7 @@ Partial Public Class PDF
                     Dim deductible As ArrayList = New ArrayList
 
                     'The plan exists, we will add the data.
-                    For Each [type] As String In planPremiums(planName).Item(coinsuranceType).Keys
+                    For Each [type] As String In planPremiums(planId).Item(coinsuranceType).Keys
 
                         If Not matrixDeductible.ContainsKey([type]) Then
                             matrixDeductible.Add([type], vbNullString)
@@ -434,7 +432,7 @@ Partial Public Class PDF
                         ' "{0:f}" gives fixed-point output with two decimals in the current
                         ' culture, e.g. 123.4 becomes "$123.40". A premium must exist for
                         ' every selected coinsurance and deductible pair.
-                        pdf.Pages(0).Fields("MMPremium" & rowAlphaNumerics(sortedCoinsuranceIndex) & mmIndex).Value = String.Format("${0:f}", premiums(planName).Item(coinsuranceType).Item(deductibleType))
+                        pdf.Pages(0).Fields("MMPremium" & rowAlphaNumerics(sortedCoinsuranceIndex) & mmIndex).Value = String.Format("${0:f}", premiums(planId).Item(coinsuranceType).Item(deductibleType))
                         pdf.Pages(0).Fields("MMPremium" & rowAlphaNumerics(sortedCoinsuranceIndex) & mmIndex).Flatten = True
 
                         mmIndex += 1
@@ -453,7 +451,7 @@ Partial Public Class PDF
 
 
                 'Set the plan name
-                pdf.Pages(0).Fields("HSAPlanType" & hsaIndex).Value = parameters.pdfLookUp("planName").Item(planName)
+                pdf.Pages(0).Fields("HSAPlanType" & hsaIndex).Value = parameters.pdfLookUp("planName").Item(planId)
                 pdf.Pages(0).Fields("HSAPlanType" & hsaIndex).Flatten = True
 
                 'Increment the counter
@@ -478,7 +476,7 @@ Partial Public Class PDF
                 Dim coinsurance As ArrayList = New ArrayList
 
                 'The plan exists, we will add the data.
-                For Each [type] As String In planPremiums(planName).Keys
+                For Each [type] As String In planPremiums(planId).Keys
 
                     If Not matrixCoinsurance.ContainsKey([type]) Then
                         matrixCoinsurance.Add([type], vbNullString)
@@ -507,7 +505,7 @@ Partial Public Class PDF
                     Dim deductible As ArrayList = New ArrayList
 
                     'The plan exists, we will add the data.
-                    For Each [type] As String In planPremiums(planName).Item(coinsuranceType).Keys
+                    For Each [type] As String In planPremiums(planId).Item(coinsuranceType).Keys
 
                         If Not matrixDeductible.ContainsKey([type]) Then
                             matrixDeductible.Add([type], vbNullString)
@@ -537,11 +535,11 @@ Partial Public Class PDF
 
                         ' The out-of-pocket value is written as given, without the currency
                         ' formatting used for premiums.
-                        pdf.Pages(0).Fields("HSAOutOfPocketMax" & hsaIndex).Value = oopMax(planName).Item(coinsuranceType).Item(deductibleType)
+                        pdf.Pages(0).Fields("HSAOutOfPocketMax" & hsaIndex).Value = oopMax(planId).Item(coinsuranceType).Item(deductibleType)
 
                         pdf.Pages(0).Fields("HSAOutOfPocketMax" & hsaIndex).Flatten = True
 
-                        pdf.Pages(0).Fields("HSAPremium" & hsaIndex).Value = String.Format("${0:f}", premiums(planName).Item(coinsuranceType).Item(deductibleType))
+                        pdf.Pages(0).Fields("HSAPremium" & hsaIndex).Value = String.Format("${0:f}", premiums(planId).Item(coinsuranceType).Item(deductibleType))
                         pdf.Pages(0).Fields("HSAPremium" & hsaIndex).Flatten = True
 
                         hsaIndex += 1

@@ -192,40 +192,40 @@ Partial Public Class Quote
       ' The getter knows only the benefit and state option fields that BenefitsSave reads. Any
       ' other key returns an empty string, not that field's value.
       key = key.ToUpper
-      Dim deprecatedValue As String = ""
+      Dim itemValue As String = ""
       Select Case key
         Case "LIFEINSURANCE"
-          deprecatedValue = _lifeInsurance
+          itemValue = _lifeInsurance
         Case "MATERNITY"
-          deprecatedValue = _maternity
+          itemValue = _maternity
         Case "SUPPLEMENTALACCIDENT"
-          deprecatedValue = _supplementalAccident
+          itemValue = _supplementalAccident
         Case "STATE_CO_HHC"
-          deprecatedValue = _state_CO_HHC
+          itemValue = _state_CO_HHC
         Case "STATE_GA_BMM"
-          deprecatedValue = _state_GA_BMM
+          itemValue = _state_GA_BMM
         Case "STATE_GA_BMT"
-          deprecatedValue = _state_GA_BMT
+          itemValue = _state_GA_BMT
         Case "STATE_GA_HHT"
-          deprecatedValue = _state_GA_HHT
+          itemValue = _state_GA_HHT
         Case "STATE_GA_MDB"
-          deprecatedValue = _state_GA_MDB
+          itemValue = _state_GA_MDB
         Case "STATE_GA_MOB"
-          deprecatedValue = _state_GA_MOB
+          itemValue = _state_GA_MOB
         Case "STATE_MS_DSM"
-          deprecatedValue = _state_MS_DSM
+          itemValue = _state_MS_DSM
         Case "STATE_MS_MAM"
-          deprecatedValue = _state_MS_MAM
+          itemValue = _state_MS_MAM
         Case "STATE_MS_MIL"
-          deprecatedValue = _state_MS_MIL
+          itemValue = _state_MS_MIL
         Case "STATE_MS_DAN"
-          deprecatedValue = _state_MS_DAN
+          itemValue = _state_MS_DAN
         Case "STATE_MS_CIM"
-          deprecatedValue = _state_MS_CIM
+          itemValue = _state_MS_CIM
         Case "STATE_TX_SMB"
-          deprecatedValue = _state_TX_SMB
+          itemValue = _state_TX_SMB
       End Select
-      Return deprecatedValue
+      Return itemValue
     End Get
     Set(ByVal Value As Object)
       ' Keys match case-insensitively because they are uppercased. A key that matches no case is
