@@ -19,7 +19,7 @@ namespace WelneTra
 		public static ArrayList GetCoinsuranceOptions(ref Database database, IMO IMO, string state, int planId)
 		{
 			string strSQL;
-			OleDbCommand cmdRecordset;
+			OleDbCommand command;
 			OleDbDataReader oleReader;
 			ArrayList arList = new ArrayList();
 
@@ -31,12 +31,12 @@ namespace WelneTra
 			"WHERE ps.isActive = 1 AND pl.isActive = 1 AND po.isActive = 1 AND ps.imo = ? AND " +
 			"ps.state = ? AND pl.planId = " + planId + ") As options GROUP BY coinsurance, coinsurance_formatted, sort ORDER BY sort";
 
-			cmdRecordset = new OleDbCommand(strSQL, database.connection);
+			command = new OleDbCommand(strSQL, database.connection);
 			// OleDb binds ? markers by position, so these two must stay in the same order as imo
 			// and state appear in the SQL.
-			cmdRecordset.Parameters.AddWithValue("?", IMO.ToString());
-			cmdRecordset.Parameters.AddWithValue("?", state ?? string.Empty);
-			oleReader = cmdRecordset.ExecuteReader();
+			command.Parameters.AddWithValue("?", IMO.ToString());
+			command.Parameters.AddWithValue("?", state ?? string.Empty);
+			oleReader = command.ExecuteReader();
 
 			if (oleReader.HasRows)
 			{
@@ -57,7 +57,7 @@ namespace WelneTra
 		public static ArrayList GetDeductibleOptions(ref Database database, IMO IMO, string state, int planId)
 		{
 			string strSQL;
-			OleDbCommand cmdRecordset;
+			OleDbCommand command;
 			OleDbDataReader oleReader;
 			ArrayList arList = new ArrayList();
 
@@ -69,10 +69,10 @@ namespace WelneTra
 			"WHERE ps.isActive = 1 AND pl.isActive = 1 AND po.isActive = 1 AND ps.imo = ? AND " +
 			"ps.state = ? AND pl.planId = " + planId + ") As options GROUP BY deductible, deductible_formatted, sort ORDER BY sort";
 
-			cmdRecordset = new OleDbCommand(strSQL, database.connection);
-			cmdRecordset.Parameters.AddWithValue("?", IMO.ToString());
-			cmdRecordset.Parameters.AddWithValue("?", state ?? string.Empty);
-			oleReader = cmdRecordset.ExecuteReader();
+			command = new OleDbCommand(strSQL, database.connection);
+			command.Parameters.AddWithValue("?", IMO.ToString());
+			command.Parameters.AddWithValue("?", state ?? string.Empty);
+			oleReader = command.ExecuteReader();
 
 			if (oleReader.HasRows)
 			{
@@ -94,7 +94,7 @@ namespace WelneTra
 		public static ArrayList GetDeductibleAndCoinsuranceOptions(ref Database database, IMO IMO, string state, int planId, char hsaDelimiter)
 		{
 			string strSQL;
-			OleDbCommand cmdRecordset;
+			OleDbCommand command;
 			OleDbDataReader oleReader;
 			ArrayList arList = new ArrayList();
 
@@ -108,10 +108,10 @@ namespace WelneTra
 			"GROUP BY deductible, deductible_formatted, coinsurance, coinsurance_formatted, deductible_sort, coinsurance_sort " +
 			"ORDER BY deductible_sort, coinsurance_sort";
 
-			cmdRecordset = new OleDbCommand(strSQL, database.connection);
-			cmdRecordset.Parameters.AddWithValue("?", IMO.ToString());
-			cmdRecordset.Parameters.AddWithValue("?", state ?? string.Empty);
-			oleReader = cmdRecordset.ExecuteReader();
+			command = new OleDbCommand(strSQL, database.connection);
+			command.Parameters.AddWithValue("?", IMO.ToString());
+			command.Parameters.AddWithValue("?", state ?? string.Empty);
+			oleReader = command.ExecuteReader();
 
 			if (oleReader.HasRows)
 			{
@@ -133,7 +133,7 @@ namespace WelneTra
 		{
 			string strSQL;
 			string strFamilyType = "I";
-			OleDbCommand cmdRecordset;
+			OleDbCommand command;
 			object val;
 
 			// Family type is "F" when there are dependents or when spsSex is anything other than
@@ -153,10 +153,10 @@ namespace WelneTra
 			strSQL = "SELECT TOP 1 IIF(ISNULL(coinsurance), '', coinsurance) FROM rates_plan_defaults WHERE imo = ? AND state IN (?, 'XX') AND " +
 				"familyType = '" + strFamilyType + "' AND planId = " + planId + " ORDER BY state";
 
-			cmdRecordset = new OleDbCommand(strSQL, database.connection);
-			cmdRecordset.Parameters.AddWithValue("?", IMO.ToString());
-			cmdRecordset.Parameters.AddWithValue("?", state ?? string.Empty);
-			val = cmdRecordset.ExecuteScalar();
+			command = new OleDbCommand(strSQL, database.connection);
+			command.Parameters.AddWithValue("?", IMO.ToString());
+			command.Parameters.AddWithValue("?", state ?? string.Empty);
+			val = command.ExecuteScalar();
 
 			// ExecuteScalar gives null when no default row matches, and that reaches the caller as
 			// null; a row with a null coinsurance comes back as an empty string instead.
@@ -167,7 +167,7 @@ namespace WelneTra
 		{
 			string strSQL;
 			string strFamilyType = "I";
-			OleDbCommand cmdRecordset;
+			OleDbCommand command;
 			object val;
 
 			if (depCnt > 0)
@@ -182,10 +182,10 @@ namespace WelneTra
 			strSQL = "SELECT TOP 1 IIF(ISNULL(deductible), '', deductible) FROM rates_plan_defaults WHERE imo = ? AND state IN (?, 'XX') AND " +
 				"familyType = '" + strFamilyType + "' AND planId = " + planId + " ORDER BY state";
 
-			cmdRecordset = new OleDbCommand(strSQL, database.connection);
-			cmdRecordset.Parameters.AddWithValue("?", IMO.ToString());
-			cmdRecordset.Parameters.AddWithValue("?", state ?? string.Empty);
-			val = cmdRecordset.ExecuteScalar();
+			command = new OleDbCommand(strSQL, database.connection);
+			command.Parameters.AddWithValue("?", IMO.ToString());
+			command.Parameters.AddWithValue("?", state ?? string.Empty);
+			val = command.ExecuteScalar();
 
 			// Returns null when no default row matches and an empty string when the matched row
 			// has no deductible.
@@ -196,7 +196,7 @@ namespace WelneTra
 		{
 			string strSQL;
 			string strFamilyType = "I";
-			OleDbCommand cmdRecordset;
+			OleDbCommand command;
 			object val;
 
 			if (depCnt > 0)
@@ -213,10 +213,10 @@ namespace WelneTra
 			strSQL = "SELECT TOP 1 IIF(ISNULL(planId), 0, planId) FROM rates_plan_defaults WHERE imo = ? AND state IN (?, 'XX') AND " +
 				"familyType = '" + strFamilyType + "' ORDER BY state";
 
-			cmdRecordset = new OleDbCommand(strSQL, database.connection);
-			cmdRecordset.Parameters.AddWithValue("?", IMO.ToString());
-			cmdRecordset.Parameters.AddWithValue("?", state ?? string.Empty);
-			val = cmdRecordset.ExecuteScalar();
+			command = new OleDbCommand(strSQL, database.connection);
+			command.Parameters.AddWithValue("?", IMO.ToString());
+			command.Parameters.AddWithValue("?", state ?? string.Empty);
+			val = command.ExecuteScalar();
 
 			// Convert.ToInt32 turns a missing row (null) into 0, the same value a null planId
 			// gives through IIF, so 0 means "no default plan".
@@ -231,7 +231,7 @@ namespace WelneTra
 		public static Hashtable GetOopMax(ref Database database, IMO IMO, string state)
 		{
 			string strSQL, stCoinsurance, stDeductible, stOopMax, stPlanId;
-			OleDbCommand cmdRecordset;
+			OleDbCommand command;
 			OleDbDataReader oleReader;
 			Hashtable htOopMax = new Hashtable();
 
@@ -240,12 +240,12 @@ namespace WelneTra
 			"INNER JOIN rates_plans_by_state ps ON po.planOptionId = ps.planOptionId) WHERE pl.isActive = 1 AND po.isActive = 1 AND ps.isActive = 1 AND " +
 			"ps.state = ? AND ps.imo = ? ORDER BY pl.planId, pcc.sort, pdc.sort";
 
-			cmdRecordset = new OleDbCommand(strSQL, database.connection);
+			command = new OleDbCommand(strSQL, database.connection);
 			// Parameters here are bound state first, then distributor, matching the order of the ?
 			// markers; OleDb binds by position, not by name.
-			cmdRecordset.Parameters.AddWithValue("?", state ?? string.Empty);
-			cmdRecordset.Parameters.AddWithValue("?", IMO.ToString());
-			oleReader = cmdRecordset.ExecuteReader();
+			command.Parameters.AddWithValue("?", state ?? string.Empty);
+			command.Parameters.AddWithValue("?", IMO.ToString());
+			oleReader = command.ExecuteReader();
 
 			if (oleReader.HasRows)
 			{
@@ -290,7 +290,7 @@ namespace WelneTra
 		public static ArrayList GetPlanOptions(ref Database database, IMO IMO, string state, string spsSex, int depCnt, bool childQuote = false)
 		{
 			string strSQL;
-			OleDbCommand cmdRecordset;
+			OleDbCommand command;
 			OleDbDataReader oleReader;
 			ArrayList arList = new ArrayList();
 			bool bEmployeeOnly;
@@ -332,10 +332,10 @@ namespace WelneTra
 
 			strSQL = strSQL + " GROUP BY planId, name, singleQuote, familyQuote, basicQuote, childQuote, sort ORDER BY sort";
 
-			cmdRecordset = new OleDbCommand(strSQL, database.connection);
-			cmdRecordset.Parameters.AddWithValue("?", state ?? string.Empty);
-			cmdRecordset.Parameters.AddWithValue("?", IMO.ToString());
-			oleReader = cmdRecordset.ExecuteReader();
+			command = new OleDbCommand(strSQL, database.connection);
+			command.Parameters.AddWithValue("?", state ?? string.Empty);
+			command.Parameters.AddWithValue("?", IMO.ToString());
+			oleReader = command.ExecuteReader();
 
 			if (oleReader.HasRows)
 			{
@@ -365,7 +365,7 @@ namespace WelneTra
 		{
 			string strSQL;
 			Parameter prm;
-			OleDbCommand cmdRecordset;
+			OleDbCommand command;
 			OleDbDataReader oleReader;
 
 			strSQL = "SELECT pdf.page, dl.file FROM ((rates_plans_pdf_info pdf " +
@@ -373,9 +373,9 @@ namespace WelneTra
 			"INNER JOIN rates_plans pl ON pdf.planTypeId = pl.planTypeId) " +
 			"WHERE dl.isActive = 1 AND pdf.state = ? AND pl.planId = " + planId;
 
-			cmdRecordset = new OleDbCommand(strSQL, database.connection);
-			cmdRecordset.Parameters.AddWithValue("?", state ?? string.Empty);
-			oleReader = cmdRecordset.ExecuteReader();
+			command = new OleDbCommand(strSQL, database.connection);
+			command.Parameters.AddWithValue("?", state ?? string.Empty);
+			oleReader = command.ExecuteReader();
 
 			prm = null;
 
@@ -404,7 +404,7 @@ namespace WelneTra
 		public static Hashtable GetStopLoss(ref Database database, IMO IMO, string state)
 		{
 			string strSQL, stCoinsurance, stDeductible, stStopLoss, stPlanId;
-			OleDbCommand cmdRecordset;
+			OleDbCommand command;
 			OleDbDataReader oleReader;
 			Hashtable htStopLoss = new Hashtable();
 
@@ -413,10 +413,10 @@ namespace WelneTra
 			"INNER JOIN rates_plans_by_state ps ON po.planOptionId = ps.planOptionId) WHERE pl.isActive = 1 AND po.isActive = 1 AND ps.isActive = 1 AND " +
 			"ps.state = ? AND ps.imo = ? ORDER BY pl.planId, pcc.sort, pdc.sort";
 
-			cmdRecordset = new OleDbCommand(strSQL, database.connection);
-			cmdRecordset.Parameters.AddWithValue("?", state ?? string.Empty);
-			cmdRecordset.Parameters.AddWithValue("?", IMO.ToString());
-			oleReader = cmdRecordset.ExecuteReader();
+			command = new OleDbCommand(strSQL, database.connection);
+			command.Parameters.AddWithValue("?", state ?? string.Empty);
+			command.Parameters.AddWithValue("?", IMO.ToString());
+			oleReader = command.ExecuteReader();
 
 			if (oleReader.HasRows)
 			{

@@ -1,7 +1,6 @@
 using System;
 using System.Collections;
 using System.IO;
-using System.Runtime.CompilerServices;
 using System.Xml;
 using System.Xml.Serialization;
 
@@ -73,12 +72,12 @@ namespace WelneTra.Update
 			{
 				// A missing file yields an empty WelneTra, so HaveVersion is false rather than an
 				// exception being thrown.
-				return Activator.CreateInstance(typeof(WelneTra));
+				return new WelneTra();
 			}
 			object result;
 
 			FileStream r = new FileStream(filename, FileMode.Open, FileAccess.Read);
-			var withBlock = new XmlSerializer(typeof(WelneTra));
+			var serializer = new XmlSerializer(typeof(WelneTra));
 			XmlReaderSettings settings = new XmlReaderSettings();
 			// DTDs are refused and no resolver is set, so the update file cannot pull in external
 			// entities or expand entity definitions.
@@ -86,7 +85,7 @@ namespace WelneTra.Update
 			settings.XmlResolver = null;
 			using (XmlReader reader = XmlReader.Create(r, settings))
 			{
-				result = RuntimeHelpers.GetObjectValue(withBlock.Deserialize(reader));
+				result = serializer.Deserialize(reader);
 			}
 			r.Close();
 			return result;
