@@ -174,9 +174,9 @@ Public Class DetailsDialog
         ' MRU
         str &= String.Format("[{0}\MRU]", "Software\WelneTra 4.0") & ControlChars.NewLine
 
-        For Each value As String In registry.MRUList.Keys
+        For Each key As String In registry.MRUList.Keys
 
-            str &= String.Format("{0}={1}", value, registry.MRUList(value)) & ControlChars.NewLine
+            str &= String.Format("{0}={1}", key, registry.MRUList(key)) & ControlChars.NewLine
 
         Next
 
@@ -185,9 +185,9 @@ Public Class DetailsDialog
         ' PlanDetails
         str &= String.Format("[{0}\Plan Details]", "Software\WelneTra 4.0") & ControlChars.NewLine
 
-        For Each value As String In registry.PlanDetails.Keys
+        For Each key As String In registry.PlanDetails.Keys
 
-            str &= String.Format("{0}={1}", value, registry.PlanDetails(value)) & ControlChars.NewLine
+            str &= String.Format("{0}={1}", key, registry.PlanDetails(key)) & ControlChars.NewLine
 
         Next
 
@@ -196,9 +196,9 @@ Public Class DetailsDialog
         ' ProposalOptions
         str &= String.Format("[{0}\Proposal Options]", "Software\WelneTra 4.0") & ControlChars.NewLine
 
-        For Each value As String In registry.ProposalOptions.Keys
+        For Each key As String In registry.ProposalOptions.Keys
 
-            str &= String.Format("{0}={1}", value, registry.ProposalOptions(value)) & ControlChars.NewLine
+            str &= String.Format("{0}={1}", key, registry.ProposalOptions(key)) & ControlChars.NewLine
 
         Next
 
@@ -212,9 +212,9 @@ Public Class DetailsDialog
 
         ' Hashtable keys come out in no fixed order, so these lines can appear in a different
         ' order between exports.
-        For Each value As String In tblRegistration.Keys
+        For Each key As String In tblRegistration.Keys
 
-            str &= String.Format("{0}={1}", value, tblRegistration(value)) & ControlChars.NewLine
+            str &= String.Format("{0}={1}", key, tblRegistration(key)) & ControlChars.NewLine
 
         Next
 

@@ -233,9 +233,9 @@ Partial Public Class DocumentLibrary
         currentDocument = Nothing
         Dim docs As Hashtable
         Dim category As String
-        Dim categorySubNode As TreeNode
-        Dim categories As Hashtable
         Dim categoryNode As TreeNode
+        Dim categories As Hashtable
+        Dim libraryNode As TreeNode
         Dim document As String
         Dim documents As Hashtable
         Dim documentNode As TreeNode
@@ -245,7 +245,7 @@ Partial Public Class DocumentLibrary
         Dim filter As String = Nothing
         Dim filterValues As New ArrayList
         categories = New Hashtable
-        categoryNode = New TreeNode("Document Library")
+        libraryNode = New TreeNode("Document Library")
         filter = "WHERE dl.isActive = 1"
         ' Documents with no IMO row are shown to every IMO. Documents that have rows are shown
         ' only to a matching IMO.
@@ -310,7 +310,7 @@ Partial Public Class DocumentLibrary
         reader.Close()
         For Each category In categories.Keys
             docs = categories.Item(category)
-            categorySubNode = New TreeNode(category)
+            categoryNode = New TreeNode(category)
             For Each document In docs.Keys
                 documentNode = New TreeNode(document)
                 documentNode.ImageIndex = 8
@@ -321,12 +321,12 @@ Partial Public Class DocumentLibrary
                 documentNode.Tag = categories.Item(category).Item(document).Item("description") & delimiter & _
                     categories.Item(category).Item(document).Item("path") & delimiter & category
                 documentNode.ContextMenu = ContextMenu_PDF
-                categorySubNode.Nodes.Add(documentNode)
+                categoryNode.Nodes.Add(documentNode)
             Next
-            categoryNode.Nodes.Add(categorySubNode)
+            libraryNode.Nodes.Add(categoryNode)
         Next
         TreeView.Nodes.Clear()
-        TreeView.Nodes.Add(categoryNode)
+        TreeView.Nodes.Add(libraryNode)
         TreeView.ExpandAll()
         Me.Cursor = Cursors.Arrow
         StatusBarPanel_Help.Text = "Ready"

@@ -232,7 +232,7 @@ Public Class MySavedQuotes
 
     End Sub
 
-    Private Sub Click_Table_Quotes(ByVal sender As Object, ByVal e As System.EventArgs) Handles Table_Quote.DoubleClick
+    Private Sub DoubleClick_Table_Quote(ByVal sender As Object, ByVal e As System.EventArgs) Handles Table_Quote.DoubleClick
 
 #Region " Local Variables "
         Dim quoteId As Integer
@@ -915,7 +915,7 @@ Public Class MySavedQuotes
     ''' This fills the three detail panes from the Tag of the first selected row. An empty selection
     ''' leaves them unchanged.
     ''' </summary>
-    Private Sub SelectionChanged_TableModel_BQ(ByVal sender As Object, ByVal e As XPTable.Events.SelectionEventArgs) Handles TableModel_Quote.SelectionChanged
+    Private Sub SelectionChanged_TableModel_Quote(ByVal sender As Object, ByVal e As XPTable.Events.SelectionEventArgs) Handles TableModel_Quote.SelectionChanged
         If Me.TableModel_Quote.Selections.SelectedItems.Length = 0 Then Exit Sub
         Me.LoadBenefit(e.TableModel.Selections.SelectedItems(0).Tag.Item("benefit"))
         Me.LoadContact(e.TableModel.Selections.SelectedItems(0).Tag.Item("contact"))

@@ -192,7 +192,7 @@ Public Class PrintOptionsDialog
 
     End Sub
 
-    Private Sub Click_Table_Forms(ByVal sender As Object, ByVal e As System.EventArgs) Handles Table_Forms.DoubleClick
+    Private Sub DoubleClick_Table_Forms(ByVal sender As Object, ByVal e As System.EventArgs) Handles Table_Forms.DoubleClick
 
         If Me.TableModel_Forms.Selections.SelectedItems.Length = 0 Then Exit Sub
 

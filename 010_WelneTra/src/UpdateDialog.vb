@@ -112,14 +112,14 @@ Public Class UpdateDialog : Inherits System.Windows.Forms.Form
         Try
             Label_Status.Text = "Checking for updates..."
 
-            Dim WebRequest As HttpWebRequest = CType(System.Net.WebRequest.Create(Me.appRegistry.CheckForUpdatesURL), HttpWebRequest)
-            Dim WebResponse As HttpWebResponse = CType(WebRequest.GetResponse(), HttpWebResponse)
+            Dim request As HttpWebRequest = CType(System.Net.WebRequest.Create(Me.appRegistry.CheckForUpdatesURL), HttpWebRequest)
+            Dim response As HttpWebResponse = CType(request.GetResponse(), HttpWebResponse)
             Dim WebStream As Stream
             Dim WebStreamRead As StreamReader
             Dim WebStreamWrite As StreamWriter
             Dim webString As String
-            If WebRequest.HaveResponse = True Then
-                WebStream = WebResponse.GetResponseStream()
+            If request.HaveResponse = True Then
+                WebStream = response.GetResponseStream()
                 WebStreamRead = New StreamReader(WebStream, Encoding.UTF8)
                 WebStreamWrite = File.CreateText(Me.appRegistry.TemporaryPath & xmlFilename)
                 webString = WebStreamRead.ReadToEnd
