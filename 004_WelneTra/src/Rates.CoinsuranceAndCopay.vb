@@ -10,7 +10,7 @@ Partial Public Class Rates
         Dim coinsurance As Decimal
         Dim keys As New ArrayList
         Dim qDate As String = quote.effectiveDate
-        Dim dt As DateTime = Convert.ToDateTime(quote.effectiveDate)
+        Dim dt As DateTime = quote.effectiveDate
         Dim applicantTier As String = GetFamilyType(familySize)
         Dim category As PlanCategory = parameters.GetPlanCategory(quote.planId)
         Dim defaultState As String = "XX"

@@ -80,16 +80,16 @@ Partial Public Class Rates
         rates.Add("trendFactor", cache("trend").Item(quote.effectiveDate.Year.ToString).Item(quote.effectiveDate.Month.ToString).Item(quote.effectiveDate.Day.ToString))
 
         rates.Add("stateFactor", 1.0F)
-        ' Only category 3 uses stateFactor; every other category, including 1, takes
+        ' Only PPO uses stateFactor; every other category, including HSA, takes
         ' stateFactorHSA.
-        If planCategory = 3 Then
+        If planCategory = PlanCategory.PPO Then
             rates("stateFactor") = stateFactors("stateFactor")
         Else
             rates("stateFactor") = stateFactors("stateFactorHSA")
         End If
 
         rates.Add("HSAPlusMarketingFactor", 1.0F)
-        If planCategory = 2 Then
+        If planCategory = PlanCategory.HSAPLUS Then
             rates("HSAPlusMarketingFactor") = stateFactors("HSAPlusMarketingFactor")
         End If
 
@@ -113,7 +113,7 @@ Partial Public Class Rates
         ' quotes get no spouse discount.
         If asoFactors = True Or spsSex = "-" Then
             rates("spsDiscount") = 1.0F
-        ElseIf planCategory = 2 Then
+        ElseIf planCategory = PlanCategory.HSAPLUS Then
             rates("spsDiscount") = stateFactors("HSAPlusSpsDiscountFactor")
         Else
             rates("spsDiscount") = stateFactors("spsDiscountFactor")
@@ -122,9 +122,9 @@ Partial Public Class Rates
 
         ' HSA Plus and defined contribution fund and 99999 margin plans get automatic coveredLives factor
         rates.Add("coveredLivesFactor", 0.0F)
-        ' Categories 2 and 3 always get 1.0. Plan types 5 and 7 get 1.0 only for a single
+        ' HSAPLUS and PPO always get 1.0. Plan types 5 and 7 get 1.0 only for a single
         ' applicant. Other multi-applicant quotes read the table, capped at maxApplicants.
-        If planCategory = 2 Or planCategory = 3 Then
+        If planCategory = PlanCategory.HSAPLUS Or planCategory = PlanCategory.PPO Then
             rates("coveredLivesFactor") = 1.0F
         ElseIf planTypeId = 5 Or planTypeId = 7 Then
             If appGrpSize > 1 Then
@@ -160,7 +160,7 @@ Partial Public Class Rates
 
 
         'special exception for AMT Colorado
-        If planCategory = 2 And quote.state = "CO" Then
+        If planCategory = PlanCategory.HSAPLUS And quote.state = "CO" Then
 
             ' don't apply "regular" rates for AMT Colorado
 
@@ -173,7 +173,7 @@ Partial Public Class Rates
         If asoFactors = False Then
             If spsSex <> "-" Then
                 'special exception for AMT Colorado
-                If planCategory = 2 And quote.state = "CO" Then
+                If planCategory = PlanCategory.HSAPLUS And quote.state = "CO" Then
 
                     ' don't apply "regular" rates for AMT Colorado
 
@@ -186,7 +186,7 @@ Partial Public Class Rates
 
         If depGrpSize > 0 Then
             'special exception for AMT Colorado
-            If planCategory = 2 And quote.state = "CO" Then
+            If planCategory = PlanCategory.HSAPLUS And quote.state = "CO" Then
 
                 ' don't apply "regular" rates for AMT Colorado
 
@@ -310,10 +310,10 @@ Partial Public Class Rates
         rates.Add("maternity", 0.0F)
         If asoFactors = False Then
             If quote.maternity = "Y" Then
-                ' Maternity is added only for categories other than 1 and 2, and never on ASO
+                ' Maternity is added only for categories other than HSA and HSAPLUS, and never on ASO
                 ' quotes.
-                If (Not planCategory = 1 And _
-                    Not planCategory = 2) Then
+                If (Not planCategory = PlanCategory.HSA And _
+                    Not planCategory = PlanCategory.HSAPLUS) Then
                     rates("maternity") = maternity
                 End If
             End If
@@ -404,10 +404,10 @@ Partial Public Class Rates
         rates.Add("state_GA_MOB", 0.0F)
         If quote.state = "GA" Then
             If quote.state_GA_BMM = "Y" Then rates("state_GA_BMM") = state_GA_BMM
-            If quote.state_GA_BMT = "Y" Then rates("state_GA_BMT") = 0.05000000074505806
-            If quote.state_GA_HHT = "Y" Then rates("state_GA_HHT") = 0.05000000074505806
+            If quote.state_GA_BMT = "Y" Then rates("state_GA_BMT") = state_GA_BMT
+            If quote.state_GA_HHT = "Y" Then rates("state_GA_HHT") = state_GA_HHT
             If quote.state_GA_MDB = "Y" Then rates("state_GA_MDB") = state_GA_MDB
-            If quote.state_GA_MOB = "Y" Then rates("state_GA_MOB") = 0.5
+            If quote.state_GA_MOB = "Y" Then rates("state_GA_MOB") = state_GA_MOB
         End If
 
         ' All five Mississippi keys are pre-filled for each person, so the result has the same

@@ -102,7 +102,7 @@ Partial Public Class Rates
         appCount = GetApplicantCount(quote.spsSex, quote.depCnt, quote.childQuote = 1)
 
         fromDate = quote.effectiveDate
-        searchDate = Convert.ToDateTime(quote.effectiveDate)
+        searchDate = quote.effectiveDate
         familyType = GetFamilyType(appCount)
 
         ' These stay as the effective date and "XX" if no cached date passes every check.

@@ -518,9 +518,9 @@ Partial Public Class DocumentLibrary
         Dim err As Hashtable
         err = errors.GetError(errorCode)
         If Not err Is Nothing Then
-            ' MessageBoxIcon values 32 and 64 are Question and Information. These show only
-            ' the stored message, without the code or exception text.
-            If err.Item("icon") = 32 Or err.Item("icon") = 64 Then
+            ' Question and Information messages show only the stored message, without the code
+            ' or exception text.
+            If err.Item("icon") = MessageBoxIcon.Question Or err.Item("icon") = MessageBoxIcon.Information Then
                 MessageBox.Show(err.Item("message"), err.Item("caption"), CType(err.Item("buttons"), MessageBoxButtons), CType(err.Item("icon"), MessageBoxIcon))
             Else
                 MessageBox.Show("Error Code " & errorCode & " - " & err.Item("message") & vbCrLf & vbCrLf & exception, err.Item("caption"), CType(err.Item("buttons"), MessageBoxButtons), CType(err.Item("icon"), MessageBoxIcon))

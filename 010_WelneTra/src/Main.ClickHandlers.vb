@@ -290,7 +290,7 @@ Partial Public Class Main
         Me.TextBox_Zip.Text = ""
         Me.UpdateQuote("state", Me.TextBox_State.Text, True)
         ' A cleared zip is stored as "0", not as an empty string.
-        Me.UpdateQuote("zip", CStr(0), True)
+        Me.UpdateQuote("zip", "0", True)
     End Sub
 
     Private Sub Click_Button_Close(ByVal sender As Object, ByVal e As EventArgs) Handles Button_Close.Click

@@ -546,12 +546,12 @@ Partial Public Class Main
         ' A version with fewer than three parts, or with a part that isn't numeric, throws inside
         ' the Try and is reported as not applicable.
         Try
-            Dim currentVersionElements() As String = CurrentVersion.Split(CType(".", Char))
+            Dim currentVersionElements() As String = CurrentVersion.Split("."c)
             Dim currentMajor As Integer = Convert.ToInt32(currentVersionElements(0))
             Dim currentMinor As Integer = Convert.ToInt32(currentVersionElements(1))
             Dim currentBuild As Integer = Convert.ToInt32(currentVersionElements(2))
 
-            Dim updateVersionElements() As String = UpdateVersion.Split(CType(".", Char))
+            Dim updateVersionElements() As String = UpdateVersion.Split("."c)
             Dim updateMajor As Integer = Convert.ToInt32(updateVersionElements(0))
             Dim updateMinor As Integer = Convert.ToInt32(updateVersionElements(1))
             Dim updateBuild As Integer = Convert.ToInt32(updateVersionElements(2))

@@ -73,7 +73,7 @@ Partial Public Class Main
                 ' HSA values combine both parts as "deductible-coinsurance". For example,
                 ' "2500-80" splits into deductible "2500" (index 0) and coinsurance "80" (index
                 ' 1).
-                deductibleCoinsuranceParts = Convert.ToString(ComboBox_PD_HSA_DeductibleCoinsurance.SelectedValue).Split(CType("-", Char))
+                deductibleCoinsuranceParts = Convert.ToString(ComboBox_PD_HSA_DeductibleCoinsurance.SelectedValue).Split("-"c)
                 planCoinsurance = deductibleCoinsuranceParts(1)
                 planDeductible = deductibleCoinsuranceParts(0)
             End If
@@ -82,7 +82,7 @@ Partial Public Class Main
 
             ' The first entry is kept as the fallback. A match needs both parts to be equal.
             For Each planParameter In planDeductibleCoinsuranceList
-                deductibleCoinsuranceParts = planParameter.ValueMember.Split(CType("-", Char))
+                deductibleCoinsuranceParts = planParameter.ValueMember.Split("-"c)
                 If planCoinsuranceDeductibleFirst Is Nothing Then
                     planCoinsuranceDeductibleFirst = deductibleCoinsuranceParts
                 End If
@@ -101,7 +101,7 @@ Partial Public Class Main
 
             ' Read the values back from the combo box so the quote stores exactly the pair that
             ' ended up selected, whether that was the match or the fallback.
-            deductibleCoinsuranceParts = Convert.ToString(ComboBox_PD_HSA_DeductibleCoinsurance.SelectedValue).Split(CType("-", Char))
+            deductibleCoinsuranceParts = Convert.ToString(ComboBox_PD_HSA_DeductibleCoinsurance.SelectedValue).Split("-"c)
             planCoinsurance = deductibleCoinsuranceParts(1)
             planDeductible = deductibleCoinsuranceParts(0)
 
@@ -224,7 +224,7 @@ Partial Public Class Main
             ' The boxes beyond the dependant count are cleared and their rate-ups set to "0". The
             ' flag is held while their text is cleared.
             initializing = True
-            For index As Integer = Convert.ToInt32(TextBox_BQ_DepCnt.Text) + 1 To 10
+            For index As Integer = Convert.ToInt32(TextBox_BQ_DepCnt.Text) + 1 To maximumDepCnt
                 With DirectCast(Panel_DepRateUp.Controls("TextBox_BQ_DepRateUp" & index.ToString), TextBox)
                     .BackColor = parameters.backColorDisabled
                     .Enabled = False
@@ -234,7 +234,7 @@ Partial Public Class Main
             Next
             initializing = False
         Else
-            For index As Integer = 1 To 10
+            For index As Integer = 1 To maximumDepCnt
                 UpdateQuote("depRateUp" & index.ToString, "0", True)
             Next
         End If
@@ -554,7 +554,7 @@ Partial Public Class Main
             End If
 
             ' The tab index is converted to a Boolean: 0 gives False and 1 gives True.
-            plans = GetPlanOptions(ratesDatabase, IMO, TextBox_State.Text, CStr(ComboBox_BQ_SpsSex.SelectedValue), planDepCnt, Convert.ToBoolean(Convert.ToInt32(TabControl_BQCQ.SelectedIndex)))
+            plans = GetPlanOptions(ratesDatabase, IMO, TextBox_State.Text, CStr(ComboBox_BQ_SpsSex.SelectedValue), planDepCnt, Convert.ToBoolean(TabControl_BQCQ.SelectedIndex))
 
             initializing = True
             ComboBox_PD_Plan.DataSource = plans

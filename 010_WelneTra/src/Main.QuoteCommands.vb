@@ -123,7 +123,7 @@ Partial Public Class Main
             ' Only IEnumerable is assumed of the data source, so the first element is taken by
             ' a loop that exits on its first pass.
             For Each effectiveDateParameter In CType(ComboBox_EffectiveDate.DataSource, IEnumerable)
-                effectiveDate0 = CType(effectiveDateParameter, Parameter).ValueMember
+                effectiveDate0 = effectiveDateParameter.ValueMember
                 Exit For
             Next
             If effectiveDate0 <> "" Then ComboBox_EffectiveDate.SelectedValue = effectiveDate0
@@ -245,7 +245,7 @@ Partial Public Class Main
         End If
 
         ' Additional Child
-        TabControl_BQCQ.SelectedIndex = CInt(quote.childQuote.ToString)
+        TabControl_BQCQ.SelectedIndex = quote.childQuote
         ' The single dependants group box is moved onto whichever tab is active. Its tab-order
         ' slot is then set for that page: 7 on the basic page and 18 on the child page. Any
         ' other childQuote value leaves the group where it is.
@@ -324,7 +324,7 @@ Partial Public Class Main
             Catch ex As Exception
                 ' If the default quote fails to open, the default is set to 0 before the error
                 ' is shown.
-                If defaultQuote Then SetDefaultQuote(CInt("0"))
+                If defaultQuote Then SetDefaultQuote(0)
                 ShowError("122", ex.Message)
                 UpdateStatusHelp("READY", "")
                 Exit Sub

@@ -194,9 +194,9 @@ Partial Public Class Main
         Dim myError As Hashtable = errors.GetError(errorCode)
 
         If Not myError Is Nothing Then
-            ' MessageBoxIcon values 32 (Question) and 64 (Information) are not errors, so those
-            ' messages leave out the "Error Code" prefix.
-            If myError.Item("icon") = 32 Or myError.Item("icon") = 64 Then
+            ' Question and Information messages are not errors, so they leave out the "Error
+            ' Code" prefix.
+            If myError.Item("icon") = MessageBoxIcon.Question Or myError.Item("icon") = MessageBoxIcon.Information Then
                 MessageBox.Show(myError.Item("message") & vbCrLf & vbCrLf & exception, CType(myError.Item("caption"), String), _
                     CType(myError.Item("buttons"), MessageBoxButtons), CType(myError.Item("icon"), MessageBoxIcon))
             Else

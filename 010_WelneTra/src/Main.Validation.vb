@@ -41,8 +41,8 @@ Partial Public Class Main
 
                 ' Long descriptions keep only their first 40 characters plus "...". For example,
                 ' 50 characters show as 40 followed by "...".
-                If newCaption.Length > 40 Then
-                    newCaption = newCaption.Substring(0, 40) & "..."
+                If newCaption.Length > maximumQuoteCaptionLength Then
+                    newCaption = newCaption.Substring(0, maximumQuoteCaptionLength) & "..."
                 End If
 
                 newCaption = "WelneTra - Zensanix Life and Health - " & newCaption
@@ -56,8 +56,8 @@ Partial Public Class Main
 
         Else
 
-            If newCaption.Length > 40 Then
-                newCaption = newCaption.Substring(0, 40) & "..."
+            If newCaption.Length > maximumQuoteCaptionLength Then
+                newCaption = newCaption.Substring(0, maximumQuoteCaptionLength) & "..."
             End If
 
             newCaption = "WelneTra - Zensanix Life and Health - " & newCaption
@@ -79,7 +79,7 @@ Partial Public Class Main
             ' returning False.
             Dim tempAge As Integer = Convert.ToInt16(appAge)
 
-            If tempAge >= 18 And tempAge <= 63 Then
+            If tempAge >= minimumAppAge And tempAge <= maximumAppAge Then
                 Return True
             Else
                 Return False
@@ -115,7 +115,7 @@ Partial Public Class Main
             ' Valid counts are 0 through 10, inclusive. Empty text is invalid.
             Dim tempDepCnt As Integer = Convert.ToInt16(depCnt)
 
-            If tempDepCnt >= 0 And tempDepCnt <= 10 Then
+            If tempDepCnt >= minimumDepCnt And tempDepCnt <= maximumDepCnt Then
                 Return True
             Else
                 Return False
@@ -162,7 +162,7 @@ Partial Public Class Main
             Dim tempRateUp As Integer = Convert.ToInt16(rateUp)
 
             ' The rate-up must be from 0 to 100, inclusive.
-            If 0 <= tempRateUp And tempRateUp <= 100 Then
+            If minimumRateUp <= tempRateUp And tempRateUp <= maximumRateUp Then
                 Return True
             Else
                 Return False
@@ -215,8 +215,8 @@ Partial Public Class Main
         Dim messageId As String = ""
         Dim controlSender As TextBox = DirectCast(sender, TextBox)
 
-        ' 65 to 90 and 97 to 122 are the ASCII codes for A to Z and a to z.
-        If x = Keys.Back Or (65 <= x And x <= 90) Or (97 <= x And x <= 122) Then
+        ' Keys.A to Keys.Z are the character codes for A to Z; 97 to 122 are those for a to z.
+        If x = Keys.Back Or (Keys.A <= x And x <= Keys.Z) Or (97 <= x And x <= 122) Then
             'Backspace, A-Z lower/uppercase are okay
         Else
             If controlSender Is TextBox_CI_MiddleInitial Then

@@ -180,7 +180,7 @@ Partial Public Class Main
                 ' With a spouse added, a valid dependent count of exactly 10 is lowered to 9. Any
                 ' other count is left as it is.
                 If VerifyDepCnt(TextBox_BQ_DepCnt.Text) Then
-                    If Convert.ToInt32(TextBox_BQ_DepCnt.Text) = 10 Then
+                    If Convert.ToInt32(TextBox_BQ_DepCnt.Text) = maximumDepCnt Then
                         TextBox_BQ_DepCnt.Text = Convert.ToInt32(TextBox_BQ_DepCnt.Text) - 1
                         UpdateQuote("depCnt", TextBox_BQ_DepCnt.Text, True)
                     End If

@@ -458,9 +458,8 @@ Public Class MyCoverLetters
 		' exception text.
 		Dim errorData As Hashtable = Me.errors.GetError(errorCode)
 		If Not errorData Is Nothing Then
-			' 32 and 64 are MessageBoxIcon.Question and MessageBoxIcon.Information. Those
-			' messages are shown without the "Error Code" prefix.
-			If errorData("icon") = 32 Or errorData("icon") = 64 Then
+			' Question and Information messages are shown without the "Error Code" prefix.
+			If errorData("icon") = MessageBoxIcon.Question Or errorData("icon") = MessageBoxIcon.Information Then
 				MessageBox.Show(errorData("message") & ControlChars.NewLine & _
 					ControlChars.NewLine & exception, _
 					CType(errorData("caption"), String), _

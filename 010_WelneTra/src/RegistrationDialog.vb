@@ -90,11 +90,10 @@ Public Class RegistrationDialog
 
     Private Sub ValidateNumeric(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox_Zip.KeyPress, TextBox_Phone_A.KeyPress, TextBox_Phone_B.KeyPress, TextBox_Phone_C.KeyPress
         Dim keyVal As Integer = Asc(e.KeyChar)
-        Dim txt As TextBox = sender
 
-        ' Key 8 is Backspace; everything else except 0-9 is swallowed.
-        If keyVal = 8 Or _
-        (keyVal >= 48 And keyVal <= 57) Then    'Numbers0-9
+        ' Backspace and 0-9 pass; everything else is swallowed.
+        If keyVal = Keys.Back Or _
+        (keyVal >= Keys.D0 And keyVal <= Keys.D9) Then    'Numbers0-9
         Else
             e.Handled = True
             Beep()

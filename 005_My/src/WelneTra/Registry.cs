@@ -240,9 +240,9 @@ namespace WelneTra
 		{
 			MRUList = new Hashtable();
 			object MRUItem = null;
-			// Reads slots "1" to "4", matching TotalMRUItems; missing slots are skipped, so the
+			// Reads slots "1" to TotalMRUItems; missing slots are skipped, so the
 			// table may hold fewer than four entries and the keys need not be consecutive.
-			for (int i = 1; i <= 4; i++) {
+			for (int i = 1; i <= TotalMRUItems; i++) {
 				if (ReadValue(HKeyLocalMachine, MRUListKey, Convert.ToString(i), ref MRUItem)) {
 					if (MRUItem != null) {
 						MRUList.Add(Convert.ToString(i), Conversions.ToString(MRUItem));
@@ -328,7 +328,7 @@ namespace WelneTra
 
 		private void SaveMRUList()
 		{
-			for (int i = 1; i <= 4; i++) {
+			for (int i = 1; i <= TotalMRUItems; i++) {
 				// A slot missing from the table yields null here, which makes SetValue throw;
 				// WriteValue then returns false and the slot is not written.
 				WriteValue(HKeyLocalMachine, MRUListKey, Convert.ToString(i), MRUList[Convert.ToString(i)]);
