@@ -82,9 +82,8 @@ Partial Public Class Rates
 
 			End While
 		Else
-			Dim aMessage As String = "Failed to cache " & uiName
 			reader.Close()
-			Throw New Exception(aMessage)
+			Throw New Exception("Failed to cache " & uiName)
 		End If
 		reader.Close()
 
@@ -132,9 +131,8 @@ Partial Public Class Rates
 
 			End While
 		Else
-			Dim aMessage As String = "Failed to cache " & uiName
 			reader.Close()
-			Throw New Exception(aMessage)
+			Throw New Exception("Failed to cache " & uiName)
 		End If
 		reader.Close()
 
@@ -170,9 +168,8 @@ Partial Public Class Rates
 
 			End While
 		Else
-			Dim aMessage As String = "Failed to cache " & uiName
 			reader.Close()
-			Throw New Exception(aMessage)
+			Throw New Exception("Failed to cache " & uiName)
 		End If
 		reader.Close()
 
@@ -228,9 +225,8 @@ Partial Public Class Rates
 				If Not state(uiName)(dateString)(category).ContainsKey(aState) Then state(uiName)(dateString)(category).Add(aState, aState)
 			End While
 		Else
-			Dim aMessage As String = "Failed to cache " & uiName
 			reader.Close()
-			Throw New Exception(aMessage)
+			Throw New Exception("Failed to cache " & uiName)
 		End If
 		reader.Close()
 
@@ -279,9 +275,8 @@ Partial Public Class Rates
 				If Not state(uiName)(category).ContainsKey(aState) Then state(uiName)(category).Add(aState, aState)
 			End While
 		Else
-			Dim aMessage As String = "Failed to cache " & uiName
 			reader.Close()
-			Throw New Exception(aMessage)
+			Throw New Exception("Failed to cache " & uiName)
 		End If
 		reader.Close()
 
@@ -332,9 +327,8 @@ Partial Public Class Rates
 
 			End While
 		Else
-			Dim aMessage As String = "Failed to cache " & uiName
 			reader.Close()
-			Throw New Exception(aMessage)
+			Throw New Exception("Failed to cache " & uiName)
 		End If
 		reader.Close()
 
@@ -371,9 +365,8 @@ Partial Public Class Rates
 				If Not cache(uiName)(familyType)(months).ContainsKey(deductible) Then cache(uiName)(familyType)(months).Add(deductible, factor)
 			End While
 		Else
-			Dim aMessage As String = "Failed to cache " & uiName
 			reader.Close()
-			Throw New Exception(aMessage)
+			Throw New Exception("Failed to cache " & uiName)
 		End If
 		reader.Close()
 
@@ -410,9 +403,8 @@ Partial Public Class Rates
 
 			End While
 		Else
-			Dim aMessage As String = "Failed to cache " & uiName
 			reader.Close()
-			Throw New Exception(aMessage)
+			Throw New Exception("Failed to cache " & uiName)
 		End If
 		reader.Close()
 
@@ -452,9 +444,8 @@ Partial Public Class Rates
 
 			End While
 		Else
-			Dim aMessage As String = "Failed to cache " & uiName
 			reader.Close()
-			Throw New Exception(aMessage)
+			Throw New Exception("Failed to cache " & uiName)
 		End If
 		reader.Close()
 
@@ -496,9 +487,8 @@ Partial Public Class Rates
 			End While
 
 		Else
-			Dim aMessage As String = "Failed to cache " & uiName
 			reader.Close()
-			Throw New Exception(aMessage)
+			Throw New Exception("Failed to cache " & uiName)
 		End If
 		reader.Close()
 
@@ -539,9 +529,8 @@ Partial Public Class Rates
 
 			End While
 		Else
-			Dim aMessage As String = "Failed to cache " & uiName
 			reader.Close()
-			Throw New Exception(aMessage)
+			Throw New Exception("Failed to cache " & uiName)
 		End If
 		reader.Close()
 
@@ -577,9 +566,8 @@ Partial Public Class Rates
 
 			End While
 		Else
-			Dim aMessage As String = "Failed to cache " & uiName
 			reader.Close()
-			Throw New Exception(aMessage)
+			Throw New Exception("Failed to cache " & uiName)
 		End If
 		reader.Close()
 
@@ -623,9 +611,8 @@ Partial Public Class Rates
 
 			End While
 		Else
-			Dim aMessage As String = "Failed to cache " & uiName
 			reader.Close()
-			Throw New Exception(aMessage)
+			Throw New Exception("Failed to cache " & uiName)
 		End If
 		reader.Close()
 
@@ -660,9 +647,8 @@ Partial Public Class Rates
 
 			End While
 		Else
-			Dim aMessage As String = "Failed to cache " & uiName
 			reader.Close()
-			Throw New Exception(aMessage)
+			Throw New Exception("Failed to cache " & uiName)
 		End If
 		reader.Close()
 
@@ -698,9 +684,8 @@ Partial Public Class Rates
 				If Not cache(uiName)(benefit)(age).ContainsKey(sex) Then cache(uiName)(benefit)(age).Add(sex, premium)
 			End While
 		Else
-			Dim aMessage As String = "Failed to cache " & uiName
 			reader.Close()
-			Throw New Exception(aMessage)
+			Throw New Exception("Failed to cache " & uiName)
 		End If
 		reader.Close()
 
@@ -739,9 +724,8 @@ Partial Public Class Rates
 				If Not cache(uiName)(age)(sex).ContainsKey(deductible) Then cache(uiName)(age)(sex).Add(deductible, premium)
 			End While
 		Else
-			Dim aMessage As String = "Failed to cache " & uiName
 			reader.Close()
-			Throw New Exception(aMessage)
+			Throw New Exception("Failed to cache " & uiName)
 		End If
 		reader.Close()
 
@@ -782,9 +766,8 @@ Partial Public Class Rates
 
 			End While
 		Else
-			Dim aMessage As String = "Failed to cache " & uiName
 			reader.Close()
-			Throw New Exception(aMessage)
+			Throw New Exception("Failed to cache " & uiName)
 		End If
 		reader.Close()
 
@@ -826,9 +809,8 @@ Partial Public Class Rates
 
 			End While
 		Else
-			Dim aMessage As String = "Failed to cache " & uiName
 			reader.Close()
-			Throw New Exception(aMessage)
+			Throw New Exception("Failed to cache " & uiName)
 		End If
 		reader.Close()
 	End Sub

@@ -9,7 +9,6 @@ Partial Public Class Rates
     Public Function CalculateQuote(ByVal quote As Quote, Optional ByVal breakOuts As BreakOuts = Rates.BreakOuts.Include) As Hashtable
 
         Dim factors As Hashtable
-        Dim premium As Hashtable
 
         ' The zip is checked before any factor lookup, so an unquotable zip never reaches the
         ' database.
@@ -25,9 +24,7 @@ Partial Public Class Rates
             Throw New Exception(Exc.Message)
         End Try
 
-        premium = GetPremiums(quote, factors, breakOuts)
-
-        Return premium
+        Return GetPremiums(quote, factors, breakOuts)
 
     End Function
 

@@ -112,7 +112,7 @@ Public Class DetailsDialog
 
         ' Add the system configuration to the string
 
-        str &= String.Format("[System]") & ControlChars.NewLine
+        str &= "[System]" & ControlChars.NewLine
 
         ' The friendly name is followed by the full version. With major 5 and minor 1 this gives
         ' "OperatingSystem=WinXP (5.1.x.y)".
@@ -128,7 +128,7 @@ Public Class DetailsDialog
         ' ***************************************************************************
 
         ' Configuration
-        str &= String.Format("[Registry]") & ControlChars.NewLine
+        str &= "[Registry]" & ControlChars.NewLine
 
         ' The key name is a literal, not read from the registry. The section headers below repeat
         ' it, so change them together.

@@ -17,9 +17,9 @@ Public Class PrintOptionsDialog
         Me.planTypeId = lookupParameters.reverseLookUp.Item("planTypeId").Item(planId)
         ' These start values match the designer's checked buttons, Cover3 with Tag "2" and
         ' Quote1 with Tag "0".
-        Me.proposalCover = CByte("2")
+        Me.proposalCover = 2
         Me.proposalCoverText = ""
-        Me.proposalQuote = CSByte("0")
+        Me.proposalQuote = 0
         Me.settingsRegistry = registry
         Me.state = state
 

@@ -62,8 +62,7 @@ Partial Public Class Quote
   Public ReadOnly Property GetDescription() As String
     Get
       ' Example: "Last, First (42)". An unsaved quote shows (0).
-      Dim description As String = String.Format("{0} ({1})", GetApplicant, _Id)
-      Return description
+      Return String.Format("{0} ({1})", GetApplicant, _Id)
     End Get
   End Property
 
