@@ -3,7 +3,7 @@
 # are missing (the program ends when one is absent); the update list URL points at this machine
 # (WELNETRA_UPDATES_URL). Build first with `dotnet build WelneTra.slnx`.
 set -e
-install="$(cd "$(dirname "$0")" && pwd)/010_WelneTra/src/bin/Debug/net48/"
+install="$(cd "$(dirname "$0")" && pwd)/WelneTra/bin/Debug/net48/"
 updates="${WELNETRA_UPDATES_URL:-http://127.0.0.1:8080/WelneTra.xml}"
 csharp -e "var key = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(@\"Software\\WelneTra 4.0\");
 string[,] values = { {\"CheckForUpdates\", \"0\"}, {\"CheckForUpdatesURL\", \"$updates\"}, {\"CurrentVersion\", \"4.1.3\"},

@@ -1,5 +1,5 @@
-// Stand-in for the XPTable grid control: the models, columns, rows and cells that part 010 uses,
-// written from its calls. The control itself is in Table.cs.
+// Stand-in for the XPTable grid control: the models, columns, rows and cells that the main
+// program uses, written from its calls. The control itself is in Table.cs.
 using System;
 using System.Collections;
 using System.Collections.Generic;

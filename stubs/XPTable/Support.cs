@@ -1,5 +1,5 @@
 // Stand-in for the XPTable grid control: its event arguments, renderers, editor settings and
-// row sorting, written from the calls part 010 makes.
+// row sorting, written from the calls the main program makes.
 using System;
 using System.Collections.Generic;
 using System.Drawing;
