@@ -42,6 +42,7 @@ Public Class Updater
             If result = Windows.Forms.DialogResult.Cancel Then
                 End
             Else
+                SIM.Close()
                 SIM = New Mutex(True, mutexName, fMutexCreated)
             End If
         End While
@@ -223,6 +224,8 @@ Public Class Updater
             Me.Label_Updates.Text = "No update(s) available."
             Me.Label_Status.Text = ""
             Me.Button_Cancel.Text = "Close"
+            sqlCmd.Dispose()
+            Me.quotesDatabase.Dispose()
         Else
             counter = 0
             For Each xnUpdates In xd.SelectNodes("/WelneTra/Updates")
@@ -280,6 +283,7 @@ Public Class Updater
         Try
             p = Process.Start(spawnInfo)
             p.WaitForExit()
+            p.Dispose()
         Catch
 
         End Try

@@ -73,7 +73,7 @@ namespace System.Data.OleDb
 		}
 	}
 
-	public sealed class OleDbCommand
+	public sealed class OleDbCommand : IDisposable
 	{
 		private readonly OleDbParameterCollection parameters = new OleDbParameterCollection();
 
@@ -127,6 +127,13 @@ namespace System.Data.OleDb
 			{
 				return command.ExecuteScalar();
 			}
+		}
+
+		/// <summary>
+		/// Each Execute call makes and frees its own SQLite command, so there is nothing left to free.
+		/// </summary>
+		public void Dispose()
+		{
 		}
 
 		/// <summary>
