@@ -139,6 +139,10 @@ Partial Public Class Rates
             End If
         Next
 
+        If cache("association_fee").Item(fromDate) Is Nothing OrElse cache("association_fee").Item(fromDate).Item(Me.IMO.ToString) Is Nothing OrElse cache("association_fee").Item(fromDate).Item(Me.IMO.ToString).Item(familyType) Is Nothing Then
+            Throw New Exception(String.Format("Unable to find association fee for effective date ({0})", quote.effectiveDate))
+        End If
+
         Return cache("association_fee").Item(fromDate).Item(Me.IMO.ToString).Item(familyType).item(stateKey)
 
     End Function
