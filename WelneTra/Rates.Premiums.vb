@@ -381,11 +381,11 @@ Partial Public Class Rates
         ' set total by lifeinsurance added together for all members
         retval("total").Add("basePremium", appPremEx2 + spsPremEx2 + depPremEx2 + appCopayPremEx1 + spsDrCopay + depDrCopay + appPharmPremEx1 + spsPharmBnft + depPharmBnft)
         retval("total").Add("maternity", maternityPremium + maternityPremiumSps)
-        ' The dependent rider amounts here are read back from the dependent breakout written in
+        ' The dependent rider amounts here are computed the same way as the dependent breakout in
         ' the Include block above.
-        retval("total").Add("lifeInsurance", factors("app")("lifeInsurance") + factors("sps")("lifeInsurance") + retval("dep")("lifeInsurance"))
-        retval("total").Add("lifetimeMaximum", factors("app")("lifetimeMaximum") + factors("sps")("lifetimeMaximum") + retval("dep")("lifetimeMaximum"))
-        retval("total").Add("supplementalAccident", factors("app")("supplementalAccident") + factors("sps")("supplementalAccident") + retval("dep")("supplementalAccident"))
+        retval("total").Add("lifeInsurance", factors("app")("lifeInsurance") + factors("sps")("lifeInsurance") + Math.Round((factors("dep")("lifeInsurance") * quoteData.depCnt), 2, MidpointRounding.AwayFromZero))
+        retval("total").Add("lifetimeMaximum", factors("app")("lifetimeMaximum") + factors("sps")("lifetimeMaximum") + Math.Round((factors("dep")("lifetimeMaximum") * quoteData.depCnt), 2, MidpointRounding.AwayFromZero))
+        retval("total").Add("supplementalAccident", factors("app")("supplementalAccident") + factors("sps")("supplementalAccident") + Math.Round((factors("dep")("supplementalAccident") * quoteData.depCnt), 2, MidpointRounding.AwayFromZero))
 
         retval("total").Add("subTotalPremium", (appTotalPrem + spsTotalPrem + depTotalPrem))
 
