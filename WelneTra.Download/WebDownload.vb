@@ -33,7 +33,7 @@ Public Class WebDownload
         Dim bytesRead As Integer = 0
         Dim totalBytes As Integer
         Dim responseStream As Stream = Nothing
-        Dim fileStream As FileStream
+        Dim fileStream As FileStream = Nothing
         Dim reader As BinaryReader = Nothing
         Dim writer As StreamWriter
         Dim tempBytesRead As Integer
@@ -45,6 +45,7 @@ Public Class WebDownload
             response = CType(request.GetResponse(), HttpWebResponse)
         Catch
             completeCallback.Invoke(False)
+            Exit Sub
         End Try
 
         ' request is Nothing only when creation or the cast failed, which was already reported
@@ -100,6 +101,9 @@ Public Class WebDownload
                     End If
                     If Not responseStream Is Nothing Then
                         responseStream.Close()
+                    End If
+                    If Not fileStream Is Nothing Then
+                        fileStream.Close()
                     End If
                 End Try
             Else

@@ -13,6 +13,7 @@ Public Class WebDownloadTests
                                     End Sub
         download.Start()
         Assert.NotEmpty(completed)
+        Assert.Single(completed)
         Assert.DoesNotContain(True, completed)
     End Sub
 End Class
