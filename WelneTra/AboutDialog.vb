@@ -34,9 +34,10 @@ Public Class AboutDialog
     Private Sub Click_Button_Details(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Details.Click
 
         ' Create new dialog to show details
-        Dim details_dialog As New DetailsDialog(Me.m_registry)
-        ' Modal, so this window takes no input until the details window closes.
-        details_dialog.ShowDialog()
+        Using details_dialog As New DetailsDialog(Me.m_registry)
+            ' Modal, so this window takes no input until the details window closes.
+            details_dialog.ShowDialog()
+        End Using
 
 
     End Sub
