@@ -174,7 +174,7 @@ Partial Class DetailsDialog
         'Table_ThirdParty
         '
         Me.Table_ThirdParty.BackColor = System.Drawing.SystemColors.Window
-        Me.Table_ThirdParty.ColumnModel = Me.ColumnModel_WelneTra
+        Me.Table_ThirdParty.ColumnModel = Me.ColumnModel_ThirdParty
         Me.Table_ThirdParty.EnableToolTips = True
         Me.Table_ThirdParty.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Table_ThirdParty.ForeColor = System.Drawing.SystemColors.ControlText
@@ -192,7 +192,7 @@ Partial Class DetailsDialog
         '
         'ColumnModel_ThirdParty
         '
-        Me.ColumnModel_ThirdParty.Columns.AddRange(New XPTable.Models.Column() {Me.TextColumn_WelneTra_Name, Me.TextColumn_WelneTra_Version, Me.TextColumn_WelneTra_Major, Me.TextColumn_WelneTra_Minor, Me.TextColumn_WelneTra_Build, Me.TextColumn_WelneTra_Revision})
+        Me.ColumnModel_ThirdParty.Columns.AddRange(New XPTable.Models.Column() {Me.TextColumn_ThirdParty_Name, Me.TextColumn_ThirdParty_Version, Me.TextColumn_ThirdParty_Major, Me.TextColumn_ThirdParty_Minor, Me.TextColumn_ThirdParty_Build, Me.TextColumn_ThirdParty_Revision})
         '
         'TextColumn_ThirdParty_Name
         '
