@@ -63,13 +63,15 @@ Public Class DetailsDialog
         Try
 
             ' Create file from the information contained here
-            Dim sw As StreamWriter = File.CreateText(strFilePath)
+            Using sw As StreamWriter = File.CreateText(strFilePath)
 
-            ' Write registry export
-            sw.Write(GetDetails)
+                ' Write registry export
+                sw.Write(GetDetails)
 
-            ' Close the file
-            sw.Close()
+                ' Close the file
+                sw.Close()
+
+            End Using
 
             ' Open file in external program
             System.Diagnostics.Process.Start(strFilePath)
