@@ -276,22 +276,27 @@ Partial Public Class DocumentLibrary
         Next
         reader = command.ExecuteReader
         If reader.HasRows Then
-            Do While reader.Read
-                ' Rows whose file is not on disk are skipped, and a category is only added
-                ' here. A category whose files are all missing never gets a node.
-                If File.Exists(registry.DocumentPath & reader.GetString(reader.GetOrdinal("file"))) Then
-                    If Not categories.ContainsKey(reader.GetString(reader.GetOrdinal("category"))) Then
-                        categories.Add(reader.GetString(reader.GetOrdinal("category")), New Hashtable)
+            Try
+                Do While reader.Read
+                    ' Rows whose file is not on disk are skipped, and a category is only added
+                    ' here. A category whose files are all missing never gets a node.
+                    If File.Exists(registry.DocumentPath & reader.GetString(reader.GetOrdinal("file"))) Then
+                        If Not categories.ContainsKey(reader.GetString(reader.GetOrdinal("category"))) Then
+                            categories.Add(reader.GetString(reader.GetOrdinal("category")), New Hashtable)
+                        End If
+                        docs = categories.Item(reader.GetString(reader.GetOrdinal("category")))
+                        documents = New Hashtable
+                        documents.Add("description", reader.GetString(reader.GetOrdinal("description")))
+                        documents.Add("path", reader.GetString(reader.GetOrdinal("file")))
+                        ' Two documents with the same name in one category share one entry, and
+                        ' the later row replaces the earlier one.
+                        docs.Item(reader.GetString(reader.GetOrdinal("name"))) = documents
                     End If
-                    docs = categories.Item(reader.GetString(reader.GetOrdinal("category")))
-                    documents = New Hashtable
-                    documents.Add("description", reader.GetString(reader.GetOrdinal("description")))
-                    documents.Add("path", reader.GetString(reader.GetOrdinal("file")))
-                    ' Hashtable.Add throws on a duplicate key, so two documents with the same
-                    ' name in one category end the load with an exception.
-                    docs.Add(reader.GetString(reader.GetOrdinal("name")), documents)
-                End If
-            Loop
+                Loop
+            Catch
+                reader.Close()
+                Throw
+            End Try
         Else
             ' The tree is not cleared here, so after a filtered search finds nothing the
             ' previous tree stays on screen.

@@ -88,6 +88,11 @@ Public Class ToolsTests
                                Assert.Equal({"Application", "HSA Brochure", "PPO Brochure", "Texas Supplement"}, Documents(library))
                                library.ComboBox_State.SelectedValue = "All"
                                Assert.Equal(5, Documents(library).Length)
+                               ' Two states' documents of one name share one entry when every state is shown.
+                               run("UPDATE rates_document_library SET name = 'State Supplement' WHERE documentId IN (8, 9)")
+                               library.ComboBox_State.SelectedValue = "TX"
+                               library.ComboBox_State.SelectedValue = "All"
+                               Assert.Equal({"Application", "HSA Brochure", "PPO Brochure", "State Supplement"}, Documents(library))
                            Finally
                                run("DELETE FROM rates_document_library WHERE documentId IN (8, 9)")
                                rates.Dispose()
