@@ -55,7 +55,8 @@ Partial Public Class Main
                 fromVersion = "4.1.0"
             End If
         Catch ex As Exception
-
+            ShowError("113", ex.Message)
+            End
         End Try
 
         'WelneTra 4.1.1
@@ -96,7 +97,8 @@ Partial Public Class Main
                 fromVersion = "4.1.2"
             End If
         Catch ex As Exception
-
+            ShowError("113", ex.Message)
+            End
         End Try
 
         'WelneTra 4.1.3
@@ -138,10 +140,11 @@ Partial Public Class Main
                 cmd.CommandText = "UPDATE version SET " & _
                     "major='4', minor='1', hotfix='3', revisedDate=DATE()"
                 cmd.ExecuteNonQuery()
-                fromVersion = "4.1.2"
+                fromVersion = "4.1.3"
             End If
         Catch ex As Exception
-
+            ShowError("113", ex.Message)
+            End
         End Try
 
 
@@ -378,11 +381,14 @@ Partial Public Class Main
                 Me.ShowError("140", "Could not find custom cover letter " & registry.ProposalOptions("proposalMemoFile") & vbNewLine & vbNewLine & _
                 "Please select an alternate cover letter.")
 
-                ' The handler skips its quote updates while initializing is set, so this
-                ' fallback changes only the radio button.
+                ' The handler skips its quote updates while initializing is set, so the
+                ' quote is updated here after the radio button changes.
                 Me.initializing = True
                 Me.RadioButton_Cover1.Checked = True
                 Me.initializing = False
+                Me.UpdateQuote("proposalCover", CStr(Me.RadioButton_Cover1.Tag), True)
+                Me.UpdateQuote("proposalMemoFile", "", True)
+                Me.UpdateQuote("proposalMemoText", "", True)
 
                 Me.Button_Cover2.Enabled = False
                 Me.TextBox_Cover2.Text = ""
