@@ -405,6 +405,7 @@ TextBox_CI_LastName.LostFocus, TextBox_CI_FirstName.LostFocus
                             If Not Me.quote.IsNew And Not Me.quote.IsDirty Then Me.quote.Close() : Me.SetWorkspace(ShowOrHide.Hide, False) : Return True Else Return False
                         Case Windows.Forms.DialogResult.No
                             'Close
+                            Me.quote.Close()
                             Me.SetWorkspace(ShowOrHide.Hide, False)
                             Return True
                         Case Windows.Forms.DialogResult.Cancel
@@ -427,13 +428,12 @@ TextBox_CI_LastName.LostFocus, TextBox_CI_FirstName.LostFocus
                 Return True
             End If
         Else
-            'Dispose of PDF browser
-            Me.WebBrowser.Dispose()
-
             If Me.quote.IsDirty Then
                 'Dialog
                 Select Case MessageBox.Show("Do you want to save changes to " & Me.quote.GetDescription & "?", "WelneTra", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
                     Case Windows.Forms.DialogResult.Yes
+                        'Dispose of PDF browser
+                        Me.WebBrowser.Dispose()
                         'Save
                         Me.QuoteSave(SaveAs.None)
                         'Close
@@ -442,6 +442,8 @@ TextBox_CI_LastName.LostFocus, TextBox_CI_FirstName.LostFocus
                         Me.SetWorkspace(ShowOrHide.Hide, False)
                         Return True
                     Case Windows.Forms.DialogResult.No
+                        'Dispose of PDF browser
+                        Me.WebBrowser.Dispose()
                         'Close
                         Me.quote.Close()
 
@@ -452,6 +454,8 @@ TextBox_CI_LastName.LostFocus, TextBox_CI_FirstName.LostFocus
                         Return False
                 End Select
             Else
+                'Dispose of PDF browser
+                Me.WebBrowser.Dispose()
                 'Close quote
                 Me.quote.Close()
 
@@ -487,7 +491,7 @@ TextBox_CI_LastName.LostFocus, TextBox_CI_FirstName.LostFocus
         Me.QuoteLoad()
 
         'Setup initialization variables
-        Me.initializing = False
+        Me.initializing = True
 
         'Initialize ProposalForms
         Me.proposalForms = Me.quote.ProposalForms
