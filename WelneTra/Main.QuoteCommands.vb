@@ -297,7 +297,7 @@ Partial Public Class Main
             If quoteDialog.ShowDialog = OK Then
                 ' The current quote is closed only after the user confirms a choice, so
                 ' cancelling the dialog leaves it untouched.
-                If Not QuoteClose() Then Exit Sub
+                If Not QuoteClose() Then quoteDialog.Dispose() : Exit Sub
                 InitializeFields()
                 Try
                     ' The chosen id is read before the dialog is disposed.
@@ -461,6 +461,7 @@ Partial Public Class Main
                             quoteCovers = 2
                             quotePage = Convert.ToByte(TabControl_QMA.SelectedIndex)
                     End Select
+                    If quoteCovers = 1 Then coverLetterText = quote.proposalMemoText
                     quoteResults = rateCalculator.CalculateQuote(quote.Clone, Rates.BreakOuts.Benefits)
                     quotes = rateCalculator.CalculateQuotes(matrixPlansSelected, quote.Clone)
                     oopMax = Plans.GetOopMax(ratesDatabase, IMO, quote.state)

@@ -215,6 +215,9 @@ Public Class ProposalTests
                 Assert.Contains(LetterText, text)
                 Assert.Contains("PPO Copay", text)
                 Assert.DoesNotContain("1st Month's Total Remittance", text)
+                ' Printing builds the proposal again, with the same letter.
+                Click(main.MenuItem_File_Print)
+                Assert.Contains(LetterText, MainWindow.PdfText(main.quote.GetCachedFilename))
             End Sub)
     End Sub
 
