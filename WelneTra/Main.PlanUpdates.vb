@@ -267,15 +267,18 @@ Partial Public Class Main
             command.Parameters.AddWithValue("@imo", IMO.ToString)
 
             reader = command.ExecuteReader()
-            If reader.HasRows Then
-                While reader.Read()
-                    ' Keys are documentId values as strings. Hashtable.Add throws if the same
-                    ' documentId comes back twice.
-                    documentLookUp.Add(reader.GetInt32(reader.GetOrdinal("documentId")).ToString(), reader.GetString(reader.GetOrdinal("name")))
-                End While
-            End If
-
-            reader.Close()
+            Try
+                If reader.HasRows Then
+                    While reader.Read()
+                        ' Keys are documentId values as strings. Hashtable.Add throws if the same
+                        ' documentId comes back twice.
+                        documentLookUp.Add(reader.GetInt32(reader.GetOrdinal("documentId")).ToString(), reader.GetString(reader.GetOrdinal("name")))
+                    End While
+                End If
+            Finally
+                reader.Close()
+                command.Dispose()
+            End Try
         End If
     End Sub
 
