@@ -350,6 +350,7 @@ Public Class MyCoverLetters
 						Me.RichTextBox_ProposalMemo.Enabled = True
 					Catch ex As Exception
 						Me.ShowError("140", ex.Message)
+						Return
 					End Try
 
 					Me.Panel.BackColor = Color.White
