@@ -405,7 +405,7 @@ Public Class MySavedQuotes
         Dim properties As Hashtable
         Dim quote As String()
         Dim reader1 As OleDbDataReader
-        Dim reader2 As OleDbDataReader
+        Dim reader2 As OleDbDataReader = Nothing
         Dim row As XPTable.Models.Row
         Dim index As Integer
         Dim item As Integer
@@ -448,278 +448,283 @@ Public Class MySavedQuotes
         Me.TableModel_Benefit.Rows.Clear()
         Me.TableModel_Contact.Rows.Clear()
 
-        If reader1.HasRows() Then
+        Try
+            If reader1.HasRows() Then
 
-            Do While reader1.Read
-                index = 0
-                ' The slots are filled in the same order as the text columns of ColumnModel_Quote
-                ' (QuoteID through DepSex), so any change to the column order must be matched
-                ' here. BuildNewQuote(28) gives 29 slots, indexes 0 to 28, each starting as "-".
-                quote = Me.BuildNewQuote(28)
+                Do While reader1.Read
+                    index = 0
+                    ' The slots are filled in the same order as the text columns of ColumnModel_Quote
+                    ' (QuoteID through DepSex), so any change to the column order must be matched
+                    ' here. BuildNewQuote(28) gives 29 slots, indexes 0 to 28, each starting as "-".
+                    quote = Me.BuildNewQuote(28)
 
-                ' Construct applicant name
-                applicant = reader1.GetString(reader1.GetOrdinal("ci_firstName")) & ", " & reader1.GetString(reader1.GetOrdinal("ci_lastName"))
+                    ' Construct applicant name
+                    applicant = reader1.GetString(reader1.GetOrdinal("ci_firstName")) & ", " & reader1.GetString(reader1.GetOrdinal("ci_lastName"))
 
-                If Not reader1.GetString(reader1.GetOrdinal("ci_middleInitial")) = "" Then
-                    applicant = applicant & " " & reader1.GetString(reader1.GetOrdinal("ci_middleInitial")) & "."
-                End If
+                    If Not reader1.GetString(reader1.GetOrdinal("ci_middleInitial")) = "" Then
+                        applicant = applicant & " " & reader1.GetString(reader1.GetOrdinal("ci_middleInitial")) & "."
+                    End If
 
-                ' Set Primary Quote Properties
-                quote(index) = reader1.GetInt32(reader1.GetOrdinal("quoteId")).ToString
-                index = index + 1
-                quote(index) = applicant
-                index = index + 1
-                quote(index) = reader1.GetString(reader1.GetOrdinal("state"))
-                index = index + 1
-                quote(index) = reader1.GetInt32(reader1.GetOrdinal("zip")).ToString
-                index = index + 1
-                quote(index) = reader1.GetDateTime(reader1.GetOrdinal("effectiveDate")).ToString("MM/dd/yyyy")
-                index = index + 1
-                quote(index) = Me.parameters.reverseLookUp("ppoNetwork").Item(reader1.GetString(reader1.GetOrdinal("ppoNetwork")))
-                index = index + 1
-                quote(index) = Me.parameters.reverseLookUp("planName").Item(reader1.GetInt32(reader1.GetOrdinal("planId")).ToString)
-                index = index + 1
-                quote(index) = Me.parameters.reverseLookUp("coinsurance").Item(reader1.GetString(reader1.GetOrdinal("coinsurance")))
-                index = index + 1
-                quote(index) = Me.parameters.reverseLookUp("deductible").Item(reader1.GetString(reader1.GetOrdinal("deductible")))
-                index = index + 1
-                quote(index) = Me.parameters.reverseLookUp("lifetimeMaximum").Item(reader1.GetByte(reader1.GetOrdinal("lifetimeMaximum")).ToString)
-                index = index + 1
+                    ' Set Primary Quote Properties
+                    quote(index) = reader1.GetInt32(reader1.GetOrdinal("quoteId")).ToString
+                    index = index + 1
+                    quote(index) = applicant
+                    index = index + 1
+                    quote(index) = reader1.GetString(reader1.GetOrdinal("state"))
+                    index = index + 1
+                    quote(index) = reader1.GetInt32(reader1.GetOrdinal("zip")).ToString
+                    index = index + 1
+                    quote(index) = reader1.GetDateTime(reader1.GetOrdinal("effectiveDate")).ToString("MM/dd/yyyy")
+                    index = index + 1
+                    quote(index) = Me.parameters.reverseLookUp("ppoNetwork").Item(reader1.GetString(reader1.GetOrdinal("ppoNetwork")))
+                    index = index + 1
+                    quote(index) = Me.parameters.reverseLookUp("planName").Item(reader1.GetInt32(reader1.GetOrdinal("planId")).ToString)
+                    index = index + 1
+                    quote(index) = Me.parameters.reverseLookUp("coinsurance").Item(reader1.GetString(reader1.GetOrdinal("coinsurance")))
+                    index = index + 1
+                    quote(index) = Me.parameters.reverseLookUp("deductible").Item(reader1.GetString(reader1.GetOrdinal("deductible")))
+                    index = index + 1
+                    quote(index) = Me.parameters.reverseLookUp("lifetimeMaximum").Item(reader1.GetByte(reader1.GetOrdinal("lifetimeMaximum")).ToString)
+                    index = index + 1
 
-                ' Only planId 1, 2, 4 and 5 look up a doctor copay. Every other plan shows the
-                ' fixed text below instead.
-                If reader1.GetInt32(reader1.GetOrdinal("planId")) = 1 Or _
-                   reader1.GetInt32(reader1.GetOrdinal("planId")) = 2 Or _
-                   reader1.GetInt32(reader1.GetOrdinal("planId")) = 4 Or _
-                   reader1.GetInt32(reader1.GetOrdinal("planId")) = 5 Then
+                    ' Only planId 1, 2, 4 and 5 look up a doctor copay. Every other plan shows the
+                    ' fixed text below instead.
+                    If reader1.GetInt32(reader1.GetOrdinal("planId")) = 1 Or _
+                       reader1.GetInt32(reader1.GetOrdinal("planId")) = 2 Or _
+                       reader1.GetInt32(reader1.GetOrdinal("planId")) = 4 Or _
+                       reader1.GetInt32(reader1.GetOrdinal("planId")) = 5 Then
 
-                    quote(index) = Me.parameters.reverseLookUp("drCopay").Item(reader1.GetString(reader1.GetOrdinal("drCopay")))
-                Else
-                    quote(index) = "Subject to deductible / coin."
-                End If
+                        quote(index) = Me.parameters.reverseLookUp("drCopay").Item(reader1.GetString(reader1.GetOrdinal("drCopay")))
+                    Else
+                        quote(index) = "Subject to deductible / coin."
+                    End If
 
-                index = index + 1
-                quote(index) = Me.parameters.reverseLookUp("rateGuarantee").Item(reader1.GetByte(reader1.GetOrdinal("rateGuarantee")).ToString)
-                index = index + 1
-                quote(index) = Me.parameters.reverseLookUp("rxBenefit").Item(reader1.GetString(reader1.GetOrdinal("rxBenefit")))
-                index = index + 1
+                    index = index + 1
+                    quote(index) = Me.parameters.reverseLookUp("rateGuarantee").Item(reader1.GetByte(reader1.GetOrdinal("rateGuarantee")).ToString)
+                    index = index + 1
+                    quote(index) = Me.parameters.reverseLookUp("rxBenefit").Item(reader1.GetString(reader1.GetOrdinal("rxBenefit")))
+                    index = index + 1
 
-                ' Set Child Quote Properties
-                quote(index) = reader1.GetString(reader1.GetOrdinal("child_Quote"))
-                index = index + 1
+                    ' Set Child Quote Properties
+                    quote(index) = reader1.GetString(reader1.GetOrdinal("child_Quote"))
+                    index = index + 1
 
 #Region " Applicant "
-                ' child_Quote is "No" when childQuote is 0 and "Yes" otherwise.
-                If reader1.GetString(reader1.GetOrdinal("child_Quote")) = "No" Then
+                    ' child_Quote is "No" when childQuote is 0 and "Yes" otherwise.
+                    If reader1.GetString(reader1.GetOrdinal("child_Quote")) = "No" Then
 
-                    quote(index) = reader1.GetByte(reader1.GetOrdinal("appAge"))
-                    index = index + 1
-                    quote(index) = reader1.GetDateTime(reader1.GetOrdinal("appDob")).ToString("MM/dd/yyyy")
-                    index = index + 1
-                    quote(index) = reader1.GetString(reader1.GetOrdinal("appSex"))
-                    index = index + 1
-                    quote(index) = reader1.GetString(reader1.GetOrdinal("appTob"))
-                    index = index + 1
-                    quote(index) = Me.parameters.reverseLookUp("type").Item(reader1.GetString(reader1.GetOrdinal("appType")))
-                    index = index + 1
-                    quote(index) = reader1.GetByte(reader1.GetOrdinal("appRateUp")) & "%"
-                    index = index + 1
+                        quote(index) = reader1.GetByte(reader1.GetOrdinal("appAge"))
+                        index = index + 1
+                        quote(index) = reader1.GetDateTime(reader1.GetOrdinal("appDob")).ToString("MM/dd/yyyy")
+                        index = index + 1
+                        quote(index) = reader1.GetString(reader1.GetOrdinal("appSex"))
+                        index = index + 1
+                        quote(index) = reader1.GetString(reader1.GetOrdinal("appTob"))
+                        index = index + 1
+                        quote(index) = Me.parameters.reverseLookUp("type").Item(reader1.GetString(reader1.GetOrdinal("appType")))
+                        index = index + 1
+                        quote(index) = reader1.GetByte(reader1.GetOrdinal("appRateUp")) & "%"
+                        index = index + 1
 
 #Region " Spouse "
-                    ' Set Spouse Quote Properties
+                        ' Set Spouse Quote Properties
 
-                    If Not reader1.GetString(reader1.GetOrdinal("spsSex")) = "-" Then
+                        If Not reader1.GetString(reader1.GetOrdinal("spsSex")) = "-" Then
 
-                        quote(index) = reader1.GetByte(reader1.GetOrdinal("spsAge"))
-                        index = index + 1
-                        quote(index) = reader1.GetDateTime(reader1.GetOrdinal("spsDob")).ToString("MM/dd/yyyy")
-                        index = index + 1
-                        quote(index) = reader1.GetString(reader1.GetOrdinal("spsSex"))
-                        index = index + 1
-                        quote(index) = reader1.GetString(reader1.GetOrdinal("spsTob"))
-                        index = index + 1
-                        quote(index) = Me.parameters.reverseLookUp("type").Item(reader1.GetString(reader1.GetOrdinal("spsType")))
-                        index = index + 1
-                        quote(index) = reader1.GetByte(reader1.GetOrdinal("spsRateUp")) & "%"
-                        index = index + 1
+                            quote(index) = reader1.GetByte(reader1.GetOrdinal("spsAge"))
+                            index = index + 1
+                            quote(index) = reader1.GetDateTime(reader1.GetOrdinal("spsDob")).ToString("MM/dd/yyyy")
+                            index = index + 1
+                            quote(index) = reader1.GetString(reader1.GetOrdinal("spsSex"))
+                            index = index + 1
+                            quote(index) = reader1.GetString(reader1.GetOrdinal("spsTob"))
+                            index = index + 1
+                            quote(index) = Me.parameters.reverseLookUp("type").Item(reader1.GetString(reader1.GetOrdinal("spsType")))
+                            index = index + 1
+                            quote(index) = reader1.GetByte(reader1.GetOrdinal("spsRateUp")) & "%"
+                            index = index + 1
+#End Region
+
+                        Else
+                            ' With no spouse (spsSex is "-"), the six spouse slots are skipped and
+                            ' stay "-", which keeps the later fields on their own columns.
+                            index = index + 6
+                        End If
+
 #End Region
 
                     Else
-                        ' With no spouse (spsSex is "-"), the six spouse slots are skipped and
-                        ' stay "-", which keeps the later fields on their own columns.
-                        index = index + 6
+                        ' A child quote skips all twelve applicant and spouse slots, which keep their
+                        ' "-" placeholder, so the dependent fields still land on indexes 26 and 27.
+                        index = index + 12
                     End If
 
-#End Region
+                    ' Set Dependent Properties
+                    quote(index) = reader1.GetByte(reader1.GetOrdinal("depCnt"))
+                    index = index + 1
+                    quote(index) = reader1.GetString(reader1.GetOrdinal("depSex"))
+                    index = index + 1
 
-                Else
-                    ' A child quote skips all twelve applicant and spouse slots, which keep their
-                    ' "-" placeholder, so the dependent fields still land on indexes 26 and 27.
-                    index = index + 12
-                End If
-
-                ' Set Dependent Properties
-                quote(index) = reader1.GetByte(reader1.GetOrdinal("depCnt"))
-                index = index + 1
-                quote(index) = reader1.GetString(reader1.GetOrdinal("depSex"))
-                index = index + 1
-
-                ' Set Calculator Properties
-                quote(index) = reader1.GetString(reader1.GetOrdinal("calculatorVersion"))
-                index = index + 1
+                    ' Set Calculator Properties
+                    quote(index) = reader1.GetString(reader1.GetOrdinal("calculatorVersion"))
+                    index = index + 1
 
 #Region " Contact "
-                code = 0
-                ' There are 11 entries, indexes 0 to 10. LoadContact reads exactly these
-                ' positions, in this order.
-                contact = New String(10) {}
+                    code = 0
+                    ' There are 11 entries, indexes 0 to 10. LoadContact reads exactly these
+                    ' positions, in this order.
+                    contact = New String(10) {}
 
-                contact(code) = Convert.ToString(reader1.GetValue(reader1.GetOrdinal("ci_salutation")))
-                code = code + 1
-                contact(code) = reader1.GetString(reader1.GetOrdinal("ci_firstName"))
-                code = code + 1
-                contact(code) = Convert.ToString(reader1.GetValue(reader1.GetOrdinal("ci_middleInitial")))
-                code = code + 1
-                contact(code) = reader1.GetString(reader1.GetOrdinal("ci_lastName"))
-                code = code + 1
-                contact(code) = Convert.ToString(reader1.GetValue(reader1.GetOrdinal("ci_address1")))
-                code = code + 1
-                contact(code) = Convert.ToString(reader1.GetValue(reader1.GetOrdinal("ci_address2")))
-                code = code + 1
-                contact(code) = Convert.ToString(reader1.GetValue(reader1.GetOrdinal("ci_city")))
-                code = code + 1
-                contact(code) = reader1.GetString(reader1.GetOrdinal("state"))
-                code = code + 1
-                contact(code) = reader1.GetInt32(reader1.GetOrdinal("zip")).ToString
-                code = code + 1
-                contact(code) = Convert.ToString(reader1.GetValue(reader1.GetOrdinal("ci_phone")))
-                code = code + 1
-                contact(code) = Convert.ToString(reader1.GetValue(reader1.GetOrdinal("ci_email")))
-                code = code + 1
+                    contact(code) = Convert.ToString(reader1.GetValue(reader1.GetOrdinal("ci_salutation")))
+                    code = code + 1
+                    contact(code) = reader1.GetString(reader1.GetOrdinal("ci_firstName"))
+                    code = code + 1
+                    contact(code) = Convert.ToString(reader1.GetValue(reader1.GetOrdinal("ci_middleInitial")))
+                    code = code + 1
+                    contact(code) = reader1.GetString(reader1.GetOrdinal("ci_lastName"))
+                    code = code + 1
+                    contact(code) = Convert.ToString(reader1.GetValue(reader1.GetOrdinal("ci_address1")))
+                    code = code + 1
+                    contact(code) = Convert.ToString(reader1.GetValue(reader1.GetOrdinal("ci_address2")))
+                    code = code + 1
+                    contact(code) = Convert.ToString(reader1.GetValue(reader1.GetOrdinal("ci_city")))
+                    code = code + 1
+                    contact(code) = reader1.GetString(reader1.GetOrdinal("state"))
+                    code = code + 1
+                    contact(code) = reader1.GetInt32(reader1.GetOrdinal("zip")).ToString
+                    code = code + 1
+                    contact(code) = Convert.ToString(reader1.GetValue(reader1.GetOrdinal("ci_phone")))
+                    code = code + 1
+                    contact(code) = Convert.ToString(reader1.GetValue(reader1.GetOrdinal("ci_email")))
+                    code = code + 1
 
 #End Region
 
 #Region " Benefits "
 
-                ' Initialize list collection
-                benefits = New ArrayList()
+                    ' Initialize list collection
+                    benefits = New ArrayList()
 
-                ' Create command object
-                Const commandText2 As String = "SELECT bc.benefit, bo.description FROM ((quote_options qo" _
-                            & " INNER JOIN benefit_codes bc ON qo.benefit = bc.benefit_code)" _
-                            & " INNER JOIN benefit_options bo ON qo.benefit = bo.benefit_code AND qo.benefit_value = bo.benefit_value)" _
-                            & " WHERE quoteId = ?" _
-                            & " ORDER BY bc.benefit"
+                    ' Create command object
+                    Const commandText2 As String = "SELECT bc.benefit, bo.description FROM ((quote_options qo" _
+                                & " INNER JOIN benefit_codes bc ON qo.benefit = bc.benefit_code)" _
+                                & " INNER JOIN benefit_options bo ON qo.benefit = bo.benefit_code AND qo.benefit_value = bo.benefit_value)" _
+                                & " WHERE quoteId = ?" _
+                                & " ORDER BY bc.benefit"
 
-                ' This query runs on database2 while reader1 is still open on database1, so the
-                ' two Database objects must stay separate connections.
-                command = New OleDbCommand(commandText2, Me.database2.connection)
-                command.Parameters.Add("@quoteId", OleDbType.Integer).Value = reader1.GetInt32(reader1.GetOrdinal("quoteId"))
+                    ' This query runs on database2 while reader1 is still open on database1, so the
+                    ' two Database objects must stay separate connections.
+                    command = New OleDbCommand(commandText2, Me.database2.connection)
+                    command.Parameters.Add("@quoteId", OleDbType.Integer).Value = reader1.GetInt32(reader1.GetOrdinal("quoteId"))
 
-                Try
-                    reader2 = command.ExecuteReader
+                    Try
+                        reader2 = command.ExecuteReader
 
-                Catch ex As Exception
-                    Throw ex
+                    Catch ex As Exception
+                        Throw ex
 
-                End Try
+                    End Try
 
-                ' Fill results
-                If reader2.HasRows Then
+                    ' Fill results
+                    If reader2.HasRows Then
 
-                    Do While reader2.Read
+                        Do While reader2.Read
 
-                        ' Benefit names that begin with "state" are listed only when the parent
-                        ' form has administrativeOverride set. All other benefits are always
-                        ' listed.
-                        If reader2.GetString(0).StartsWith("state") Then
-                            If Me.myParent.administrativeOverride Then
+                            ' Benefit names that begin with "state" are listed only when the parent
+                            ' form has administrativeOverride set. All other benefits are always
+                            ' listed.
+                            If reader2.GetString(0).StartsWith("state") Then
+                                If Me.myParent.administrativeOverride Then
+                                    benefits.Add(New Parameter(reader2.GetString(0), reader2.GetString(1)))
+                                End If
+                            Else
                                 benefits.Add(New Parameter(reader2.GetString(0), reader2.GetString(1)))
                             End If
-                        Else
-                            benefits.Add(New Parameter(reader2.GetString(0), reader2.GetString(1)))
-                        End If
-                    Loop
+                        Loop
 
-                End If
+                    End If
 
-                ' Close connection
-                reader2.Close()
+                    ' Close connection
+                    reader2.Close()
 
 #End Region
 
 #Region " Properties "
-                ' forms is never filled here, so LoadProperties always shows "None selected" in
-                ' the forms list.
-                forms = New ArrayList
-                properties = New Hashtable
-                properties.Add("applicant", applicant)
-                properties.Add("quoteId", reader1.GetInt32(reader1.GetOrdinal("quoteId")))
-                properties.Add("revisedDate", reader1.GetDateTime(reader1.GetOrdinal("revisedDate")).ToString("MM/dd/yyyy"))
-                ' pdfSize is multiplied by .001 and formatted. For example, 2345678 becomes "2,346
-                ' KB".
-                properties.Add("pdfSize", Convert.ToString(reader1.GetValue(reader1.GetOrdinal("pdf_Size"))))
-                properties.Add("proposalCover", Convert.ToString(reader1.GetValue(reader1.GetOrdinal("proposalCover"))))
-                properties.Add("proposalQuote", Convert.ToString(reader1.GetValue(reader1.GetOrdinal("proposalQuote"))))
-                properties.Add("proposalMemoFile", Convert.ToString(reader1.GetValue(reader1.GetOrdinal("proposalMemoFile"))))
-                properties.Add("proposalForms", forms)
+                    ' forms is never filled here, so LoadProperties always shows "None selected" in
+                    ' the forms list.
+                    forms = New ArrayList
+                    properties = New Hashtable
+                    properties.Add("applicant", applicant)
+                    properties.Add("quoteId", reader1.GetInt32(reader1.GetOrdinal("quoteId")))
+                    properties.Add("revisedDate", reader1.GetDateTime(reader1.GetOrdinal("revisedDate")).ToString("MM/dd/yyyy"))
+                    ' pdfSize is multiplied by .001 and formatted. For example, 2345678 becomes "2,346
+                    ' KB".
+                    properties.Add("pdfSize", Convert.ToString(reader1.GetValue(reader1.GetOrdinal("pdf_Size"))))
+                    properties.Add("proposalCover", Convert.ToString(reader1.GetValue(reader1.GetOrdinal("proposalCover"))))
+                    properties.Add("proposalQuote", Convert.ToString(reader1.GetValue(reader1.GetOrdinal("proposalQuote"))))
+                    properties.Add("proposalMemoFile", Convert.ToString(reader1.GetValue(reader1.GetOrdinal("proposalMemoFile"))))
+                    properties.Add("proposalForms", forms)
 #End Region
 
 #Region " Add Quote to XPTable "
-                hash1 = New Hashtable
-                hash1.Add("benefit", benefits)
-                hash1.Add("contact", contact)
-                hash1.Add("properties", properties)
-                row = New XPTable.Models.Row
-                ' The default quote is matched as a string: quote(0) is the quoteId text, compared
-                ' with registry.DefaultQuote. Image 5 of ImageList is the default marker, and
-                ' QuoteSaveDefault uses the same image.
-                If quote(0) = Me.myParent.registry.DefaultQuote Then
-                    row.Cells.Add(New XPTable.Models.Cell("", Me.ImageList.Images(5)))
-                Else
-                    row.Cells.Add(New XPTable.Models.Cell(""))
-                End If
+                    hash1 = New Hashtable
+                    hash1.Add("benefit", benefits)
+                    hash1.Add("contact", contact)
+                    hash1.Add("properties", properties)
+                    row = New XPTable.Models.Row
+                    ' The default quote is matched as a string: quote(0) is the quoteId text, compared
+                    ' with registry.DefaultQuote. Image 5 of ImageList is the default marker, and
+                    ' QuoteSaveDefault uses the same image.
+                    If quote(0) = Me.myParent.registry.DefaultQuote Then
+                        row.Cells.Add(New XPTable.Models.Cell("", Me.ImageList.Images(5)))
+                    Else
+                        row.Cells.Add(New XPTable.Models.Cell(""))
+                    End If
 
-                For item = 0 To quote.Length - 1
-                    row.Cells.Add(New XPTable.Models.Cell(quote(item)))
-                Next
-                ' Handlers read this Tag by the keys "benefit", "contact" and "properties", and
-                ' properties("quoteId") is the Integer id. The key names must match everywhere
-                ' they are read.
-                row.Tag = hash1
-
-                ' The filter is tested against the displayed strings, such as the MM/dd/yyyy date
-                ' and the looked-up names, and not against the raw database values. It is a
-                ' regular expression, not literal text: "." matches any character, an empty filter
-                ' matches every row, and "-" matches every row that still has a placeholder slot.
-                ' A pattern that cannot be parsed makes Regex.IsMatch throw out of this method.
-                If Not filter Is Nothing Then
                     For item = 0 To quote.Length - 1
-                        If Regex.IsMatch(Convert.ToString(quote(item)), filter, RegexOptions.IgnoreCase) = True Then
-                            Me.TableModel_Quote.Rows.Add(row)
-                            ' Exit For stops after the first matching cell, so a row is added at
-                            ' most once.
-                            Exit For
-                        End If
+                        row.Cells.Add(New XPTable.Models.Cell(quote(item)))
                     Next
+                    ' Handlers read this Tag by the keys "benefit", "contact" and "properties", and
+                    ' properties("quoteId") is the Integer id. The key names must match everywhere
+                    ' they are read.
+                    row.Tag = hash1
 
-                Else
-                    Me.TableModel_Quote.Rows.Add(row)
+                    ' The filter is tested against the displayed strings, such as the MM/dd/yyyy date
+                    ' and the looked-up names, and not against the raw database values. It is a
+                    ' regular expression, not literal text: "." matches any character, an empty filter
+                    ' matches every row, and "-" matches every row that still has a placeholder slot.
+                    ' A pattern that cannot be parsed makes Regex.IsMatch throw out of this method.
+                    If Not filter Is Nothing Then
+                        For item = 0 To quote.Length - 1
+                            If Regex.IsMatch(Convert.ToString(quote(item)), filter, RegexOptions.IgnoreCase) = True Then
+                                Me.TableModel_Quote.Rows.Add(row)
+                                ' Exit For stops after the first matching cell, so a row is added at
+                                ' most once.
+                                Exit For
+                            End If
+                        Next
 
-                End If
+                    Else
+                        Me.TableModel_Quote.Rows.Add(row)
+
+                    End If
 
 #End Region
 
-            Loop
+                Loop
 
-        End If
+            End If
 
-        ' Close connection
-        reader1.Close()
+        Finally
+            If Not reader2 Is Nothing AndAlso Not reader2.IsClosed Then reader2.Close()
 
-        ' Reset Status Bar
-        Me.Cursor = Cursors.Arrow
-        Me.StatusBarPanel_Help.Text = "Ready"
+            ' Close connection
+            reader1.Close()
+
+            ' Reset Status Bar
+            Me.Cursor = Cursors.Arrow
+            Me.StatusBarPanel_Help.Text = "Ready"
+        End Try
 
 #End Region
 

@@ -304,6 +304,11 @@ namespace System.Data.OleDb
 			return reader.Read();
 		}
 
+		public bool IsClosed
+		{
+			get { return reader.IsClosed; }
+		}
+
 		public void Close()
 		{
 			reader.Close();
