@@ -115,37 +115,43 @@ Partial Public Class OpenQuoteDialog
         ' shows as "2,048 KB".
         Dim cmdStr As String = "SELECT quoteId, ci_firstName, ci_middleInitial, ci_lastName, FORMAT(pdfSize*.001, '#,##0 KB'), FORMAT(revisedDate, 'm/dd/yyyy h:nn AM/PM') FROM quote"
 
-        Dim sqlComm As New OleDbCommand(cmdStr, quoteDatabase.connection)
+        Using sqlComm As New OleDbCommand(cmdStr, quoteDatabase.connection)
 
-        reader = sqlComm.ExecuteReader
+            reader = sqlComm.ExecuteReader
 
-        If reader.HasRows Then
+            Try
 
-            While reader.Read
+                If reader.HasRows Then
 
-                item(0) = reader.GetString(3) & ", " & reader.GetString(1)
+                    While reader.Read
 
-                ' Convert.ToString turns a DBNull middle initial into "", so GetString(2) only
-                ' runs when an initial is present.
-                If Not Convert.ToString(reader.GetValue(2)) = "" Then
-                    item(0) &= " " & reader.GetString(2) & "."
+                        item(0) = reader.GetString(3) & ", " & reader.GetString(1)
+
+                        ' Convert.ToString turns a DBNull middle initial into "", so GetString(2) only
+                        ' runs when an initial is present.
+                        If Not Convert.ToString(reader.GetValue(2)) = "" Then
+                            item(0) &= " " & reader.GetString(2) & "."
+                        End If
+
+                        item(0) &= " (Quote #" & reader.GetInt32(0).ToString & ")"
+
+                        item(1) = reader.GetString(4)
+                        item(2) = reader.GetString(5)
+                        item(3) = reader.GetInt32(0).ToString
+
+                        Dim listitem As New ListViewItem(item, 0)
+
+                        ListView.Items.Add(listitem).Tag = reader.GetInt32(0).ToString
+
+                    End While
+
                 End If
 
-                item(0) &= " (Quote #" & reader.GetInt32(0).ToString & ")"
+            Finally
+                reader.Close()
+            End Try
 
-                item(1) = reader.GetString(4)
-                item(2) = reader.GetString(5)
-                item(3) = reader.GetInt32(0).ToString
-
-                Dim listitem As New ListViewItem(item, 0)
-
-                ListView.Items.Add(listitem).Tag = reader.GetInt32(0).ToString
-
-            End While
-
-        End If
-
-        reader.Close()
+        End Using
 
     End Sub
 
