@@ -70,7 +70,11 @@ Public Class PreviewDialog
                 ' The old browser must be disposed before the field is replaced, or it would stay
                 ' in Controls.
                 CloseFile()
-                NewWebBrowser(file)
+                If pageToLoad > 0 Then
+                    NewWebBrowser(New Uri(Path.GetFullPath(file)).AbsoluteUri & "#page=" & pageToLoad)
+                Else
+                    NewWebBrowser(file)
+                End If
 
                 ' Each call appends another suffix, so opening twice gives "Title - a - b".
                 If description <> "" Then
