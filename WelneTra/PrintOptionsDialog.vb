@@ -85,41 +85,44 @@ Public Class PrintOptionsDialog
         ' CInt throws if the looked-up plan type id isn't numeric.
         sqlCommand.Parameters.AddWithValue("planTypeId", CInt(Me.planTypeId))
         sqlResult = sqlCommand.ExecuteReader
+        Try
 
-        index = 1
+            index = 1
 
-        If sqlResult.HasRows Then
-            Do While sqlResult.Read
+            If sqlResult.HasRows Then
+                Do While sqlResult.Read
 
-                description = sqlResult.GetString(sqlResult.GetOrdinal("description"))
+                    description = sqlResult.GetString(sqlResult.GetOrdinal("description"))
 
-                ' The flag columns must be single-byte fields for GetByte. If a row is flagged
-                ' as both, the application label wins over the brochure one.
-                If sqlResult.GetByte(sqlResult.GetOrdinal("isApplication")).ToString = "1" Then
-                    description = "Consumer Application"
-                ElseIf sqlResult.GetByte(sqlResult.GetOrdinal("isBrochure")).ToString = "1" Then
-                    description = "Plan Design Brochure"
-                End If
+                    ' The flag columns must be single-byte fields for GetByte. If a row is flagged
+                    ' as both, the application label wins over the brochure one.
+                    If sqlResult.GetByte(sqlResult.GetOrdinal("isApplication")).ToString = "1" Then
+                        description = "Consumer Application"
+                    ElseIf sqlResult.GetByte(sqlResult.GetOrdinal("isBrochure")).ToString = "1" Then
+                        description = "Plan Design Brochure"
+                    End If
 
-                ' Hashtable.Add throws if a documentId comes back twice, which happens if a
-                ' document has more than one matching IMO or plan-type row.
-                Me.documentLookUp.Add(sqlResult.GetInt32(sqlResult.GetOrdinal("documentId")).ToString, description)
-                cell = New XPTable.Models.Cell(description)
-                ' The file path is DocumentPath joined straight to the file name, so
-                ' DocumentPath must end with a separator, e.g. "Docs\" & "app.pdf" gives
-                ' "Docs\app.pdf".
-                cell.Tag = New Parameter(sqlResult.GetInt32(sqlResult.GetOrdinal("documentId")).ToString, Me.settingsRegistry.DocumentPath & sqlResult.GetString(sqlResult.GetOrdinal("file")))
-                cell.ToolTipText = "Double-click to Preview"
-                row = New XPTable.Models.Row
-                row.Cells.Add(cell)
-                Me.TableModel_Forms.Rows.Add(row)
+                    ' Hashtable.Add throws if a documentId comes back twice, which happens if a
+                    ' document has more than one matching IMO or plan-type row.
+                    Me.documentLookUp.Add(sqlResult.GetInt32(sqlResult.GetOrdinal("documentId")).ToString, description)
+                    cell = New XPTable.Models.Cell(description)
+                    ' The file path is DocumentPath joined straight to the file name, so
+                    ' DocumentPath must end with a separator, e.g. "Docs\" & "app.pdf" gives
+                    ' "Docs\app.pdf".
+                    cell.Tag = New Parameter(sqlResult.GetInt32(sqlResult.GetOrdinal("documentId")).ToString, Me.settingsRegistry.DocumentPath & sqlResult.GetString(sqlResult.GetOrdinal("file")))
+                    cell.ToolTipText = "Double-click to Preview"
+                    row = New XPTable.Models.Row
+                    row.Cells.Add(cell)
+                    Me.TableModel_Forms.Rows.Add(row)
 
-                index += 1
+                    index += 1
 
-            Loop
-        End If
+                Loop
+            End If
 
-        sqlResult.Close()
+        Finally
+            sqlResult.Close()
+        End Try
 
         Me.Table_Forms.EndUpdate()
 
@@ -134,6 +137,8 @@ Public Class PrintOptionsDialog
         Dim selectedRadioButton As RadioButton
 
         selectedRadioButton = CType(sender, RadioButton)
+
+        If Not selectedRadioButton.Checked Then Exit Sub
 
         ' Tags are "0" for the default letter, "1" for a custom letter and "2" for none.
         Me.proposalCover = CByte(selectedRadioButton.Tag)
@@ -234,9 +239,8 @@ Public Class PrintOptionsDialog
 
         Else
 
-            ' The handler runs for both the button being unchecked and the one being checked,
-            ' since it never tests Checked. Without this flag, unchecking Cover2, Tag "1",
-            ' would open the file dialog again.
+            ' The handler skips the button being unchecked. This flag also keeps it from
+            ' running for Cover3 here.
             Me.initializing = True
             Me.RadioButton_Cover3.Checked = True
             Me.initializing = False
