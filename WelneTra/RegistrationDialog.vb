@@ -57,10 +57,10 @@ Public Class RegistrationDialog
 
 #Region "Event Procedures"
     Private Sub RegistrationDialog_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
-        ' Runs for Cancel as well as OK, so the form will not close while the data fails
-        ' VerifyRegistration; the fields are copied into registration even when closing is
-        ' refused.
-        e.Cancel = Not VerifyRegistration()
+        ' Runs for Cancel as well as OK; an enabled Cancel always closes, otherwise the form will
+        ' not close while the data fails VerifyRegistration; the fields are copied into
+        ' registration even when closing is refused.
+        If Me.DialogResult <> DialogResult.Cancel Or Not Button_Cancel.Enabled Then e.Cancel = Not VerifyRegistration()
         registration("address") = TextBox_Address.Text
         registration("city") = TextBox_City.Text
         registration("email") = TextBox_Email.Text
@@ -115,7 +115,8 @@ Public Class RegistrationDialog
 
     Private Function VerifyZip(ByVal zip As String) As String
         ' Leading zeros drop out, so "02134" compares as 2134 and falls inside "01000-02799".
-        Dim z As Integer = Convert.ToInt32(zip)
+        Dim z As Integer
+        If Not Integer.TryParse(zip, z) Then Return Nothing
         Dim param As Parameter
         Dim ranges As Array, a As Object
 

@@ -191,23 +191,31 @@ Public Class ToolsTests
         MainWindow.ResetRegistry()
         MainWindow.Run(Sub()
                            Dim main As WelneTra.Main = MainWindow.Open()
+                           Dim cancelled As Boolean = False
                            Dim asked = MainWindow.WhenShown(Of WelneTra.RegistrationDialog)(
                                Sub(dialog)
+                                   If Not cancelled Then
+                                       ' Cancel closes the dialog even while its data is incomplete, and keeps none of it.
+                                       cancelled = True
+                                       dialog.TextBox_Name.Text = "Jane Agent"
+                                       dialog.TextBox_Phone_C.Text = "12"
+                                       dialog.Button_Cancel.PerformClick()
+                                       Return
+                                   End If
                                    dialog.TextBox_Name.Text = "Jane Agent"
                                    Assert.True(dialog.Button_OK.Enabled)
                                    dialog.TextBox_State.Text = "TEX"
                                    Assert.False(dialog.Button_OK.Enabled)
                                    dialog.TextBox_Zip.Text = "00500"
                                    Assert.Equal("", dialog.TextBox_State.Text & dialog.TextBox_Zip.Text)
+                                   ' Text pasted from the context menu skips the digit filter.
+                                   dialog.TextBox_Zip.Text = "7500a"
+                                   Assert.Equal("", dialog.TextBox_State.Text & dialog.TextBox_Zip.Text)
                                    dialog.TextBox_Zip.Text = "75001"
                                    Assert.Equal("TX", dialog.TextBox_State.Text)
                                    Assert.True(dialog.Button_OK.Enabled)
                                    dialog.TextBox_Phone_C.Text = "12"
                                    Assert.False(dialog.Button_OK.Enabled)
-                                   ' Even Cancel cannot close the dialog while its data is incomplete.
-                                   dialog.Button_Cancel.PerformClick()
-                                   MainWindow.Pump()
-                                   Assert.True(dialog.Visible)
                                    dialog.TextBox_Phone_A.Text = "512"
                                    dialog.TextBox_Phone_B.Text = "555"
                                    dialog.TextBox_Phone_C.Text = "0100"
@@ -217,7 +225,9 @@ Public Class ToolsTests
                                    dialog.Button_OK.PerformClick()
                                End Sub)
                            main.MenuItem_Tools_AgentRegistration.PerformClick()
-                           Assert.Equal(1, asked.Count)
+                           Assert.Equal("Agent Smith", CStr(Microsoft.Win32.Registry.LocalMachine.OpenSubKey(WelneTra.Registry.ApplicationKey & "\Registration").GetValue("name")))
+                           main.MenuItem_Tools_AgentRegistration.PerformClick()
+                           Assert.Equal(2, asked.Count)
                            Dim saved = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(WelneTra.Registry.ApplicationKey & "\Registration")
                            Assert.Equal({"Jane Agent", "Dallas", "TX", "75001", "5125550100"}, {"name", "city", "state", "zip", "phone"}.Select(Function(name) CStr(saved.GetValue(name))).ToArray())
 
