@@ -429,6 +429,7 @@ Public Class Parameters
 		reverseLookUp("association").Add("HBA", "HealthStyle Benefits Association")
 		reverseLookUp("association").Add("SBA", "Savers Benefit Association")
 		reverseLookUp("association").Add("UBA", "United Business Association")
+		reverseLookUp("association").Add("HAAA", "Heartland Alliance of America Association")
 		reverseLookUp.Add("coinsurance", New Hashtable())
 		cmd.CommandText = "SELECT code, coinsurance FROM rates_plan_coinsurance_codes ORDER BY sort"
 		reader = cmd.ExecuteReader()
@@ -744,8 +745,9 @@ Public Class Parameters
 			reader.Read()
 			maxDate = reader.GetDateTime(0)
 			reader.Close()
+			conn.Dispose()
 
-			tempDate = minDate
+			tempDate = New Date(minDate.Year, minDate.Month, 1)
 			While (tempDate <= maxDate)
 				'Add 1st with respective 15th of all valid administrative dates.
 				mEffectiveDates.Add(New Parameter(tempDate.ToString("MM/01/yyyy"), tempDate.ToString("MM/01/yyyy")))
