@@ -144,7 +144,7 @@ Partial Public Class PDF
             ElseIf quote.planId = 3 Or quote.planId = 6 Then
                 riders = riders & vbTab & "Rx Benefit: Discount Drug Card"
             ElseIf quote.planId = 7 Or quote.planId = 8 Then
-                pdfFields("quote").Item("rxBenefit") = "Discount Drug Card"
+                riders = riders & vbTab & "Rx Benefit: Discount Drug Card"
             Else
                 riders = riders & vbTab & "Rx Benefit: Subject to deductible / coin."
             End If
