@@ -152,7 +152,8 @@ Partial Public Class PDF
                 ' In a child quote, the first column is the primary child, so it shows depRateUp
                 ' rather than appRateUp.
                 If quote.depRateUp > 0 Then rateUpRow(1) = quote.depRateUp.ToString & "%"
-                If CInt(quote.depRateUp1 + quote.depRateUp2) + _
+                If quote.depCnt > 0 And _
+                    CInt(quote.depRateUp1 + quote.depRateUp2) + _
                     CInt(quote.depRateUp3 + quote.depRateUp4) + _
                     CInt(quote.depRateUp5 + quote.depRateUp6) + _
                         CInt(quote.depRateUp7 + quote.depRateUp8) + _
