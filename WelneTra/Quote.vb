@@ -1416,6 +1416,7 @@ Partial Public Class Quote
     'Check for existence
     If reader.HasRows Then found = reader.Read
     reader.Close()
+    db.Dispose()
 
     Return found
   End Function
@@ -1678,6 +1679,7 @@ Partial Public Class Quote
       For Each entry In missing
         status &= " - " & entry & vbCrLf
       Next
+      clonedQuote.Dispose()
       Throw New Exception(status)
     End If
 
@@ -1701,6 +1703,7 @@ Partial Public Class Quote
         Dim cover2PDF As Byte() = pdfBuilder.CreateCover(clonedQuote, registration, coverLetterText)
         file = PDF.Join(cover2PDF, file)
     End Select
+    clonedQuote.Dispose()
 
     'Caching the file so it can be opened up as a temp document
     cachedFilename = GetTMPFilename
@@ -1786,6 +1789,7 @@ Partial Public Class Quote
       For Each entry In missing
         status &= " - " & entry & vbCrLf
       Next
+      clonedQuote.Dispose()
       Throw New Exception(status)
     End If
 
@@ -1825,6 +1829,7 @@ Partial Public Class Quote
         Dim cover2PDF As Byte() = pdfBuilder.CreateCover(clonedQuote, registration, _proposalMemoText)
         file = PDF.Join(cover2PDF, file)
     End Select
+    clonedQuote.Dispose()
 
     'Updating the attachment object
     If attachmentInfo("path") = "" Then
