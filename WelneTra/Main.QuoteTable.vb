@@ -88,7 +88,7 @@ Partial Public Class Main
                     Dim tmpDepRateUpMark As String = ""
 
                     If quote.depRateUp > 0 Then tmpDepRateUp = quote.depRateUp.ToString & "%"
-                    If Convert.ToInt32(CByte(quote.depRateUp1 + quote.depRateUp2)) + Convert.ToInt32(CByte(quote.depRateUp3 + quote.depRateUp4)) + Convert.ToInt32(CByte(quote.depRateUp5 + quote.depRateUp6)) + Convert.ToInt32(CByte(quote.depRateUp7 + quote.depRateUp8)) +
+                    If quote.depCnt > 0 And Convert.ToInt32(CByte(quote.depRateUp1 + quote.depRateUp2)) + Convert.ToInt32(CByte(quote.depRateUp3 + quote.depRateUp4)) + Convert.ToInt32(CByte(quote.depRateUp5 + quote.depRateUp6)) + Convert.ToInt32(CByte(quote.depRateUp7 + quote.depRateUp8)) +
                             Convert.ToInt32(CByte(quote.depRateUp9 + quote.depRateUp10)) > 0 Then
                         tmpDepRateUpMark = "*"
                     End If
