@@ -351,6 +351,11 @@ Partial Public Class Rates
             depTotalPrem = Math.Round(depPremEx2 + depDrCopay + depPharmBnft + depHHfee + depDSMfee + depMAMfee + depMILfee + depMBfee + depDBfee + depOdds, 2, MidpointRounding.AwayFromZero)
         End If
 
+        ' Dependent riders per dependent, for the breakout and the totals below.
+        Dim depLifeInsurance As Object = Math.Round((factors("dep")("lifeInsurance") * quoteData.depCnt), 2, MidpointRounding.AwayFromZero)
+        Dim depLifetimeMaximum As Object = Math.Round((factors("dep")("lifetimeMaximum") * quoteData.depCnt), 2, MidpointRounding.AwayFromZero)
+        Dim depSupplementalAccident As Object = Math.Round((factors("dep")("supplementalAccident") * quoteData.depCnt), 2, MidpointRounding.AwayFromZero)
+
         If breakOutMode = BreakOuts.Include Then
             'break out the main premium choices
             retval("app").Add("basePremium", appPremEx2 + appCopayPremEx1 + appPharmPremEx1)
@@ -368,9 +373,9 @@ Partial Public Class Rates
             retval("sps").Add("subTotalPremium", spsTotalPrem)
 
             retval("dep").Add("basePremium", depPremEx2 + depDrCopay + depPharmBnft)
-            retval("dep").Add("lifeInsurance", Math.Round((factors("dep")("lifeInsurance") * quoteData.depCnt), 2, MidpointRounding.AwayFromZero))
-            retval("dep").Add("lifetimeMaximum", Math.Round((factors("dep")("lifetimeMaximum") * quoteData.depCnt), 2, MidpointRounding.AwayFromZero))
-            retval("dep").Add("supplementalAccident", Math.Round((factors("dep")("supplementalAccident") * quoteData.depCnt), 2, MidpointRounding.AwayFromZero))
+            retval("dep").Add("lifeInsurance", depLifeInsurance)
+            retval("dep").Add("lifetimeMaximum", depLifetimeMaximum)
+            retval("dep").Add("supplementalAccident", depSupplementalAccident)
             retval("dep").Add("subTotalPremium", depTotalPrem)
         End If
 
@@ -381,11 +386,9 @@ Partial Public Class Rates
         ' set total by lifeinsurance added together for all members
         retval("total").Add("basePremium", appPremEx2 + spsPremEx2 + depPremEx2 + appCopayPremEx1 + spsDrCopay + depDrCopay + appPharmPremEx1 + spsPharmBnft + depPharmBnft)
         retval("total").Add("maternity", maternityPremium + maternityPremiumSps)
-        ' The dependent rider amounts here are computed the same way as the dependent breakout in
-        ' the Include block above.
-        retval("total").Add("lifeInsurance", factors("app")("lifeInsurance") + factors("sps")("lifeInsurance") + Math.Round((factors("dep")("lifeInsurance") * quoteData.depCnt), 2, MidpointRounding.AwayFromZero))
-        retval("total").Add("lifetimeMaximum", factors("app")("lifetimeMaximum") + factors("sps")("lifetimeMaximum") + Math.Round((factors("dep")("lifetimeMaximum") * quoteData.depCnt), 2, MidpointRounding.AwayFromZero))
-        retval("total").Add("supplementalAccident", factors("app")("supplementalAccident") + factors("sps")("supplementalAccident") + Math.Round((factors("dep")("supplementalAccident") * quoteData.depCnt), 2, MidpointRounding.AwayFromZero))
+        retval("total").Add("lifeInsurance", factors("app")("lifeInsurance") + factors("sps")("lifeInsurance") + depLifeInsurance)
+        retval("total").Add("lifetimeMaximum", factors("app")("lifetimeMaximum") + factors("sps")("lifetimeMaximum") + depLifetimeMaximum)
+        retval("total").Add("supplementalAccident", factors("app")("supplementalAccident") + factors("sps")("supplementalAccident") + depSupplementalAccident)
 
         retval("total").Add("subTotalPremium", (appTotalPrem + spsTotalPrem + depTotalPrem))
 
