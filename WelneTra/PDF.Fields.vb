@@ -4,8 +4,8 @@ Imports System.IO
 Partial Public Class PDF
 
     ''' <summary>
-    ''' Builds a two-level table: section ("common", "cover", "quote", "matrix") to field name to
-    ''' value, with all values starting empty. Hashtable.Add throws on a duplicate key, so a name
+    ''' Builds a two-level table: section ("common", "cover", "quote", "matrix", "smarttoolhsa")
+    ''' to field name to value, with all values starting empty. Hashtable.Add throws on a duplicate key, so a name
     ''' may appear only once per section, though the same name can repeat across sections.
     ''' </summary>
     Private Sub InitializePDFFields()
@@ -102,6 +102,15 @@ Partial Public Class PDF
         pdfFields("matrix").Add("rateGuarantee", "")
         pdfFields("matrix").Add("optionalBenefits1", "")
         pdfFields("matrix").Add("optionalBenefits2", "")
+
+        ' SmartTool HSA
+        pdfFields.Add("smarttoolhsa", New Hashtable)
+        pdfFields("smarttoolhsa").Add("h_line_1", "")
+        pdfFields("smarttoolhsa").Add("h_line_2", "")
+        pdfFields("smarttoolhsa").Add("h_line_3", "")
+        pdfFields("smarttoolhsa").Add("h_line_4", "")
+        pdfFields("smarttoolhsa").Add("h_line_5", "")
+        pdfFields("smarttoolhsa").Add("h_line_6", "")
     End Sub
 
     ''' <summary>
