@@ -40,10 +40,13 @@ Partial Public Class Rates
                 End If
             End If
         Next
-        ' If no date matched, qDate stays the quote's effective date and defaultState stays "XX".
+        ' If no date matched, qDate stays the quote's effective date, which is no cache key, so
+        ' any plan but PPO2 has no factor.
         ' PPO2 always gets factor 1. PPO1 always reads tier "I", whatever the family size.
         If category = PlanCategory.PPO2 Then
             coinsurance = 1
+        ElseIf cache("coinsurance").Item(qDate) Is Nothing Then
+            Throw New Exception(String.Format("Unable to find coinsurance factor for effective date ({0})", quote.effectiveDate))
         ElseIf category = PlanCategory.PPO1 Then
             coinsurance = cache("coinsurance").Item(qDate).Item(category.ToString).Item("I").Item(defaultState).Item(quote.coinsurance).Item(deductible)
         Else
