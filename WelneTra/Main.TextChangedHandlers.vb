@@ -572,11 +572,12 @@ Partial Public Class Main
         If TextBox_Zip.Text.Length = 5 Then
 
             st = VerifyZip(TextBox_Zip.Text)
-            ' The integer form drops leading zeros, so "01234" is passed to the lookups and shown
-            ' in the messages as 1234.
-            Dim zp As Integer = CType(TextBox_Zip.Text, Integer)
 
             If Not st Is Nothing Then
+
+                ' The integer form drops leading zeros, so "01234" is passed to the lookups and shown
+                ' in the messages as 1234.
+                Dim zp As Integer = CType(TextBox_Zip.Text, Integer)
 
                 Dim zipExists As Boolean = rateCalculator.VerifyZipExists(zp)
                 Dim ppoNetworks As ArrayList = Nothing

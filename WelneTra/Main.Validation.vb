@@ -184,7 +184,8 @@ Partial Public Class Main
 
         ' ValueMember holds comma-separated inclusive ranges such as "10000-10299,10400-10499".
         ' Zip 10450 matches the second range. The first matching parameter wins. Comparison is
-        ' numeric, so leading zeros do not matter.
+        ' numeric, so leading zeros do not matter. A zip that is not a number matches none.
+        If Not Integer.TryParse(zip, Nothing) Then Return Nothing
         For Each z As Parameter In Me.parameters.zips
             'Loop through each Zip structure
             For Each r As String In z.ValueMember.Split(",")

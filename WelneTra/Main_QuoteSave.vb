@@ -354,8 +354,8 @@ Partial Public Class Main
         ' the quote keeps its old effective date.
         If TextBox_Zip.Text.Length = 5 Then
             Dim stateAbbr As String = VerifyZip(TextBox_Zip.Text)
-            Dim zipcode As Integer = CInt(TextBox_Zip.Text)
             If stateAbbr IsNot Nothing Then
+                Dim zipcode As Integer = CInt(TextBox_Zip.Text)
                 Dim zipExists As Boolean = rateCalculator.VerifyZipExists(zipcode)
                 Dim zipExistsForEffectiveDate As Boolean = rateCalculator.VerifyZip(zipcode, Convert.ToDateTime(ComboBox_EffectiveDate.SelectedValue), Nothing)
                 ' A zip that is unknown, or unknown for this date, shows error 102, disables plan

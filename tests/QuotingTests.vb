@@ -356,6 +356,11 @@ Public Class QuotingTests
                            Assert.Equal(0, main.quote.appRateUp)
                            Assert.Equal("197.20", Total(main))
 
+                           ' A pasted zip that is not all digits clears the state, as an unknown zip does.
+                           main.TextBox_Zip.Text = "7500a"
+                           Assert.Equal({"", "Zip must contain numbers 0-9"}, {main.TextBox_State.Text, main.StatusBarPanel_Help.Text})
+                           main.ComboBox_EffectiveDate.SelectedIndex = 1
+
                            ' A zip of a state without rates is refused with a message, and the state is cleared.
                            Dim shown As New List(Of String)
                            MainWindow.AnswerMessages(shown, DialogResult.OK)
