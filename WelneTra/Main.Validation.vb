@@ -75,8 +75,8 @@ Partial Public Class Main
 
         If Not (appAge = "") Then
 
-            ' Convert.ToInt16 throws on text that is not a number or is above 32767, instead of
-            ' returning False.
+            ' Text that is not a number, or is above 32767, is not a valid age.
+            If Not Short.TryParse(appAge, Nothing) Then Return False
             Dim tempAge As Integer = Convert.ToInt16(appAge)
 
             If tempAge >= minimumAppAge And tempAge <= maximumAppAge Then
@@ -113,6 +113,7 @@ Partial Public Class Main
         If Not (depCnt = "") Then
 
             ' Valid counts are 0 through 10, inclusive. Empty text is invalid.
+            If Not Short.TryParse(depCnt, Nothing) Then Return False
             Dim tempDepCnt As Integer = Convert.ToInt16(depCnt)
 
             If tempDepCnt >= minimumDepCnt And tempDepCnt <= maximumDepCnt Then
@@ -159,6 +160,7 @@ Partial Public Class Main
 
         If Not (rateUp = "") Then
 
+            If Not Short.TryParse(rateUp, Nothing) Then Return False
             Dim tempRateUp As Integer = Convert.ToInt16(rateUp)
 
             ' The rate-up must be from 0 to 100, inclusive.

@@ -343,6 +343,9 @@ Public Class QuotingTests
                            Assert.Equal("Primary/Spouse age must be between 18 and 63", main.StatusBarPanel_Help.Text)
                            Assert.Equal("", main.TextBox_BQ_AppAge.Text)
                            Assert.Equal(0, main.quote.appAge)
+                           ' Pasted text that is not all digits is refused, as a number out of range is.
+                           main.TextBox_BQ_AppAge.Text = "4a"
+                           Assert.Equal("", main.TextBox_BQ_AppAge.Text)
                            main.TextBox_BQ_AppAge.Text = "40"
                            Assert.Equal("197.20", Total(main))
 
@@ -354,6 +357,9 @@ Public Class QuotingTests
                            Assert.Equal("Rate up cannot exceed 100%", main.StatusBarPanel_Help.Text)
                            Assert.Equal("0", main.TextBox_BQ_AppRateUp.Text)
                            Assert.Equal(0, main.quote.appRateUp)
+                           main.TextBox_BQ_DepCnt.Text = "1a"
+                           main.TextBox_BQ_AppRateUp.Text = "1a"
+                           Assert.Equal({"", "0"}, {main.TextBox_BQ_DepCnt.Text, main.TextBox_BQ_AppRateUp.Text})
                            Assert.Equal("197.20", Total(main))
 
                            ' A pasted zip that is not all digits clears the state, as an unknown zip does.
