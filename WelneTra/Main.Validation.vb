@@ -76,8 +76,8 @@ Partial Public Class Main
         If Not (appAge = "") Then
 
             ' Text that is not a number, or is above 32767, is not a valid age.
-            If Not Short.TryParse(appAge, Nothing) Then Return False
-            Dim tempAge As Integer = Convert.ToInt16(appAge)
+            Dim tempAge As Short
+            If Not Short.TryParse(appAge, tempAge) Then Return False
 
             If tempAge >= minimumAppAge And tempAge <= maximumAppAge Then
                 Return True
@@ -113,8 +113,8 @@ Partial Public Class Main
         If Not (depCnt = "") Then
 
             ' Valid counts are 0 through 10, inclusive. Empty text is invalid.
-            If Not Short.TryParse(depCnt, Nothing) Then Return False
-            Dim tempDepCnt As Integer = Convert.ToInt16(depCnt)
+            Dim tempDepCnt As Short
+            If Not Short.TryParse(depCnt, tempDepCnt) Then Return False
 
             If tempDepCnt >= minimumDepCnt And tempDepCnt <= maximumDepCnt Then
                 Return True
@@ -160,8 +160,8 @@ Partial Public Class Main
 
         If Not (rateUp = "") Then
 
-            If Not Short.TryParse(rateUp, Nothing) Then Return False
-            Dim tempRateUp As Integer = Convert.ToInt16(rateUp)
+            Dim tempRateUp As Short
+            If Not Short.TryParse(rateUp, tempRateUp) Then Return False
 
             ' The rate-up must be from 0 to 100, inclusive.
             If minimumRateUp <= tempRateUp And tempRateUp <= maximumRateUp Then

@@ -5,8 +5,9 @@ Partial Public Class PDF
 
     ''' <summary>
     ''' Builds a two-level table: section ("common", "cover", "quote", "matrix", "smarttoolhsa")
-    ''' to field name to value, with all values starting empty. Hashtable.Add throws on a duplicate key, so a name
-    ''' may appear only once per section, though the same name can repeat across sections.
+    ''' to field name to value, with all values starting empty. Hashtable.Add throws on a duplicate
+    ''' key, so a name may appear only once per section, though the same name can repeat across
+    ''' sections.
     ''' </summary>
     Private Sub InitializePDFFields()
         pdfFields = New Hashtable()
